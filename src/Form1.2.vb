@@ -641,4 +641,93 @@ errDMB:
         bStartUp = False
 
     End Sub
+
+    ''' <summary>
+    ''' Applies the alpha of TextBox23 (各波形のアルファ値%) to the colours the waves and distributions
+    ''' are drawn with, and shows each colour on the control whose tooltip names it.
+    ''' </summary>
+    Private Sub SetColors()
+        Dim iAlpha As Integer = CInt(Val(TextBox23.Text) * 255 / 100)
+        ColorOrgWave = Color.FromArgb(iAlpha, ColorOrgWave)
+        ColorOrgWave1 = Color.FromArgb(iAlpha, ColorOrgWave1)
+        ColorOrgWave2 = Color.FromArgb(iAlpha, ColorOrgWave2)
+        ColorOrgWave3 = Color.FromArgb(iAlpha, ColorOrgWave3)
+        ColorOrgWave4 = Color.FromArgb(iAlpha, ColorOrgWave4)
+        ColorWaveDistributed = Color.FromArgb(iAlpha, ColorWaveDistributed)
+        ColorWaveDistributed2 = Color.FromArgb(iAlpha, ColorWaveDistributed2)
+        Color1stTimeLag = Color.FromArgb(iAlpha, Color1stTimeLag)
+        ColorOrgDistribution = Color.FromArgb(iAlpha, ColorOrgDistribution)
+        ColorDistribution = Color.FromArgb(iAlpha, ColorDistribution)
+        ColorDistribution2 = Color.FromArgb(iAlpha, ColorDistribution2)
+
+        Label24.ForeColor = ColorOrgWave
+        Label16.ForeColor = ColorWaveDistributed
+        Label23.ForeColor = ColorWaveDistributed2
+        Label25.ForeColor = ColorOrgDistribution
+        Label26.ForeColor = ColorDistribution
+        Label27.ForeColor = ColorDistribution2
+        Label17.ForeColor = Color1stTimeLag
+        CheckBox12.ForeColor = ColorOrgWave1
+        CheckBox13.ForeColor = ColorOrgWave2
+        CheckBox14.ForeColor = ColorOrgWave3
+        CheckBox15.ForeColor = ColorOrgWave4
+    End Sub
+
+    ''' <summary>
+    ''' ColorDialog1 opened at the colour c: OK takes the chosen colour, Cancel keeps c.
+    ''' </summary>
+    Private Sub setColor(ByRef c As Color)
+        ColorDialog1.Color = c
+        If ColorDialog1.ShowDialog() = DialogResult.OK Then c = ColorDialog1.Color
+    End Sub
+
+    '表示：グラフの文字色
+    Private Sub setColorChar()
+        setColor(ColorChar)
+        SetColors()
+        DrawAll()
+    End Sub
+
+    '音圧波形の色
+    Private Sub setColorwave()
+        setColor(ColorOrgWave)
+        setColor(ColorWaveDistributed)
+        setColor(ColorWaveDistributed2)
+        SetColors()
+        DrawAll()
+    End Sub
+
+    '分散の色
+    Private Sub setColorDistribution()
+        setColor(ColorOrgDistribution)
+        setColor(ColorDistribution)
+        setColor(ColorDistribution2)
+        setColor(Color1stTimeLag)
+        SetColors()
+        DrawAll()
+    End Sub
+
+    '波形の種類で使う入力だけを有効にする
+    Private Sub WaveRadiobuttonCheckBboxEnableControl()
+        TextBox9.Enabled = RadioButton5.Checked Or RadioButton6.Checked Or RadioButton8.Checked Or RadioButton9.Checked Or RadioButton10.Checked
+        TextBox15.Enabled = RadioButton8.Checked Or RadioButton9.Checked Or RadioButton10.Checked
+        TextBox16.Enabled = TextBox15.Enabled
+        CheckBox16.Enabled = RadioButton9.Checked Or RadioButton10.Checked
+        TextBox19.Enabled = RadioButton10.Checked
+        TextBox1.Enabled = Not RadioButton11.Checked
+    End Sub
+
+    '分散の種類で使う入力だけを有効にする
+    Private Sub DistRadiobuttonCheckBboxEnableControl()
+        TextBox6.Enabled = RadioButton1.Checked Or RadioButton2.Checked
+        CheckBox8.Enabled = TextBox6.Enabled
+        TextBox5.Enabled = TextBox6.Enabled And CheckBox8.Checked
+        TextBox11.Enabled = TextBox5.Enabled
+        TextBox12.Enabled = TextBox5.Enabled
+        TextBox13.Enabled = TextBox5.Enabled
+    End Sub
+
+    Private Sub CheckBbox9EnableControl()
+        TextBox14.Enabled = CheckBox9.Checked
+    End Sub
 End Class

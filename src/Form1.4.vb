@@ -601,14 +601,14 @@ aaa:
             For i = 0 To (iDistributionHight - 1)
                 ' Binomial weights over iDistributionHight points, with the complemented rate as
                 ' the last argument.
-                OrgDistForm(i) = CSng(BinominalDistribution(iDistributionHight - 1, i, sngDistRate1))
+                OrgDistForm(i) = CSng(Functions1.BinominalDistribution(iDistributionHight - 1, i, sngDistRate1))
             Next
 
             If CheckBox8.Checked Then
                 For i = 0 To iDistHight - 1
                     ' A second distribution is added from iDistStartPosi on and weighted by
                     ' sngDistRate3. The buffer width set above covers its end.
-                    OrgDistForm(i + iDistStartPosi) += BinominalDistribution(iDistHight - 1, i, sngDistRate2) * sngDistRate3
+                    OrgDistForm(i + iDistStartPosi) += Functions1.BinominalDistribution(iDistHight - 1, i, sngDistRate2) * sngDistRate3
                 Next
             End If
 

@@ -1386,4 +1386,7 @@ Partial Class Form1
 
     End Sub
 
+    'Windows フォーム デザイナーで必要です。
+    Private components As System.ComponentModel.IContainer
+
 End Class

@@ -1,5 +1,6 @@
 Module Module1
     Public Const MeCopyright As String = " (C)Example Works Co.,Ltd."
+    Public Const MeText As String = "音速分散減衰" & MeCopyright
     Public sLicenseType As String = "FreeLicense"  'Defined Free or Commmercial
     Public isTestMsgBox As Boolean = False  'Display Test Message Box
     Public isDebug As Boolean = True
@@ -238,19 +239,19 @@ Module Module1
         Dim r1 As Double
         Dim r2 As Double
 
-        r1 = Timer
+        r1 = DateAndTime.Timer
         r2 = r1 + DelayTime
         If r1 > 86400 Then  '一日を越える
             r2 -= 86400
-            Do While Timer > r1
+            Do While DateAndTime.Timer > r1
                 System.Windows.Forms.Application.DoEvents()
             Loop
-            Do While r2 > Timer
+            Do While r2 > DateAndTime.Timer
                 System.Windows.Forms.Application.DoEvents()
             Loop
         Else
             r2 = r1 + DelayTime
-            Do While r2 > Timer
+            Do While r2 > DateAndTime.Timer
                 System.Windows.Forms.Application.DoEvents()
             Loop
         End If
