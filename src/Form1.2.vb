@@ -321,8 +321,9 @@ Partial Public Class Form1
             ' dimension must reach that far. The header above gives iDistributionWidth as the
             ' length.
             For i = 0 To iDistributionTotalLength - 1
+                sData = sData + Format(i, "0")
                 For j = 0 To iNoOfGraph - 1
-                    sData = sData + Format(i, "0") + "," + Format(DistForm(j, i), "0.00000")
+                    sData = sData + "," + Format(DistForm(j, i), "0.00000")
                 Next j
                 sData = sData + vbCrLf
             Next i
@@ -343,8 +344,9 @@ Partial Public Class Form1
             sData = sData + vbCrLf
             ' WaveData's second dimension must cover iDistributionWidth samples for every graph.
             For i = 0 To iDistributionWidth - 1
+                sData = sData + Format(i, "0")
                 For j = 0 To iNoOfGraph - 1
-                    sData = sData + Format(i, "0") + "," + Format(WaveData(j, i), "0.00000")
+                    sData = sData + "," + Format(WaveData(j, i), "0.00000")
                 Next j
                 sData = sData + vbCrLf
             Next i
@@ -566,7 +568,7 @@ Partial Public Class Form1
                 sData = sData + "OFF" + vbCrLf
             End If
             sData = sData + "外部元波形ファイル=,"
-            If RadioButton10.Checked = True Then
+            If RadioButton11.Checked = True Then
                 sData = sData + "ON" + vbCrLf
             Else
                 sData = sData + "OFF" + vbCrLf

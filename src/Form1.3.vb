@@ -84,7 +84,7 @@ Partial Public Class Form1
                 valdata = Mid(Data, 1, InStr(Data, vbCrLf) - 1)
                 Data = Mid(Data, InStr(Data, vbCrLf) + 2)
                 iExtWaveTotalData = Val(valdata)
-                ReDim OrgWaveData(iExtWaveTotalData)
+                ReDim ExtOrgWaveData(iExtWaveTotalData)
 
                 ' Each sample line is "label,value" ending in CRLF. A line without CRLF makes
                 ' InStr return 0, the Mid length becomes -1, and the error handler takes over.

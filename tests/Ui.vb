@@ -123,6 +123,11 @@ Friend Module Ui
         Return n
     End Function
 
+    ''' <summary>Reads one of the form's own private fields.</summary>
+    Friend Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return target.GetType.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
     ''' <summary>Calls one of the form's own private methods, as its controls do.</summary>
     Friend Sub Invoke(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object)
         target.GetType.GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
