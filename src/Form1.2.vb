@@ -201,6 +201,79 @@ Partial Public Class Form1
     End Sub
 
     ''' <summary>
+    ''' 計算描画：選択に合わせて入力を有効にし、描画する.
+    ''' </summary>
+    Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If bStartUp = True Then Exit Sub
+        WaveRadiobuttonCheckBboxEnableControl()
+        DistRadiobuttonCheckBboxEnableControl()
+        CheckBbox9EnableControl()
+        CheckBox19.Enabled = CheckBox1.Checked
+        CheckBox18.Enabled = CheckBox3.Checked
+        DrawAll()
+    End Sub
+    ''' <summary>
+    ''' 記憶の色：記憶した元波形1～4の表示色.
+    ''' </summary>
+    Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
+        If bStartUp = True Then Exit Sub
+        setColor(ColorOrgWave1)
+        setColor(ColorOrgWave2)
+        setColor(ColorOrgWave3)
+        setColor(ColorOrgWave4)
+        SetColors()
+        DrawAll()
+    End Sub
+    ''' <summary>
+    ''' ラベルの示す色の変更.
+    ''' </summary>
+    Sub Label16_DoubleClick(sender As Object, e As EventArgs) Handles Label16.DoubleClick, Label17.DoubleClick,
+        Label23.DoubleClick, Label24.DoubleClick, Label25.DoubleClick, Label26.DoubleClick, Label27.DoubleClick
+        If bStartUp = True Then Exit Sub
+        If sender Is Label16 Then setColor(ColorWaveDistributed)
+        If sender Is Label17 Then setColor(Color1stTimeLag)
+        If sender Is Label23 Then setColor(ColorWaveDistributed2)
+        If sender Is Label24 Then setColor(ColorOrgWave)
+        If sender Is Label25 Then setColor(ColorOrgDistribution)
+        If sender Is Label26 Then setColor(ColorDistribution)
+        If sender Is Label27 Then setColor(ColorDistribution2)
+        SetColors()
+        DrawAll()
+    End Sub
+    ''' <summary>
+    ''' 元波形記憶1～4：チェックした時の元音圧波形を記憶する.
+    ''' </summary>
+    Sub CheckBox12_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox12.CheckedChanged,
+        CheckBox13.CheckedChanged, CheckBox14.CheckedChanged, CheckBox15.CheckedChanged
+        If bStartUp = True Then Exit Sub
+        If sender Is CheckBox12 And CheckBox12.Checked Then OrgWaveData1 = OrgWaveData.Clone()
+        If sender Is CheckBox13 And CheckBox13.Checked Then OrgWaveData2 = OrgWaveData.Clone()
+        If sender Is CheckBox14 And CheckBox14.Checked Then OrgWaveData3 = OrgWaveData.Clone()
+        If sender Is CheckBox15 And CheckBox15.Checked Then OrgWaveData4 = OrgWaveData.Clone()
+        DrawAll()
+    End Sub
+    ''' <summary>
+    ''' ﾏｳｽの位置をλと％で表示：DrawAllが値1を描く高さが100%.
+    ''' </summary>
+    Sub PictureBox1_MouseMove(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles PictureBox1.MouseMove
+        If bStartUp = True Then Exit Sub
+        Dim g0 As Integer = Fix(e.Y / (pixelYDispHeight + pixelYspace))
+        Dim sngYCentor As Single = g0 * (pixelYDispHeight + pixelYspace) + pixelYspace + pixelYDispHeight / 2
+        Label6.Text = "X=" + Format((e.X - pixelXspace) / pixelOneLambda, "0.00") + "λ Y=" +
+            Format((sngYCentor - e.Y) / (pixelYDispHeight / 2) * 100, "0.0") + "%"
+    End Sub
+    ''' <summary>
+    ''' 右クリックの位置をピクセルで表示.
+    ''' </summary>
+    Sub PictureBox1_Click(sender As Object, e As EventArgs) Handles PictureBox1.Click
+        If bStartUp = True Then Exit Sub
+        Dim m As MouseEventArgs = e
+        If m.Button = MouseButtons.Right Then
+            Label6.Text = "X=" + Format(m.X, "0.00pixel") + " Y=" + Format(m.Y, "0.00pixel")
+        End If
+    End Sub
+
+    ''' <summary>
     ''' 取説の印刷用のヘルプファイル
     ''' </summary>
     ''' <param name="sender"></param>

@@ -910,4 +910,80 @@ Partial Public Class Form1
 
     End Sub
 
+    Private Sub TextBox23_TextChanged(sender As Object, e As EventArgs) Handles TextBox23.TextChanged
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        If (Val(TextBox23.Text) < 0) Then
+            TextBox23.Text = "0"
+        End If
+        If (Val(TextBox23.Text) > 100) Then
+            TextBox23.Text = "100"
+        End If
+
+        SetColors()
+        DrawAll()
+    End Sub
+    Private Sub TextBox23_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox23.MouseWheel
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        TextBox23.Text = MouseWheelChangeTextData(TextBox23.Text, e.Delta, 0, 100, 1)
+
+    End Sub
+    Private Sub TextBox23_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox23.KeyUp
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        TextBox23.Text = KeyUpDownChangeTextData(TextBox23.Text, e.KeyValue, 0, 100, 1, 10)
+
+    End Sub
+
+    Private Sub TextBox24_TextChanged(sender As Object, e As EventArgs) Handles TextBox24.TextChanged
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        If (Val(TextBox24.Text) < 20) Then
+            TextBox24.Text = "20"
+        End If
+        If (Val(TextBox24.Text) > 100) Then
+            TextBox24.Text = "100"
+        End If
+
+        Me.Opacity = Val(TextBox24.Text) / 100.0
+    End Sub
+    Private Sub TextBox24_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox24.MouseWheel
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        TextBox24.Text = MouseWheelChangeTextData(TextBox24.Text, e.Delta, 20, 100, 1)
+
+    End Sub
+    Private Sub TextBox24_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox24.KeyUp
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        TextBox24.Text = KeyUpDownChangeTextData(TextBox24.Text, e.KeyValue, 20, 100, 1, 10)
+
+    End Sub
+
+    Private Sub TextBox25_TextChanged(sender As Object, e As EventArgs) Handles TextBox25.TextChanged
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        If (Val(TextBox25.Text) < 0) Then
+            TextBox25.Text = "0"
+        End If
+        If (Val(TextBox25.Text) > 1) Then
+            TextBox25.Text = "1"
+        End If
+
+        DrawAll()
+    End Sub
+    Private Sub TextBox25_MouseWheel(sender As Object, e As MouseEventArgs) Handles TextBox25.MouseWheel
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        TextBox25.Text = MouseWheelChangeTextData(TextBox25.Text, e.Delta, 0, 1, 0.01)
+
+    End Sub
+    Private Sub TextBox25_KeyUp(sender As Object, e As KeyEventArgs) Handles TextBox25.KeyUp
+        If (bStartUp = True) Then Exit Sub   '初期化中
+
+        TextBox25.Text = KeyUpDownChangeTextData(TextBox25.Text, e.KeyValue, 0, 1, 0.01, 0.1)
+
+    End Sub
+
 End Class
