@@ -486,7 +486,7 @@ Module Module1
 
         Dim wmiWin32 = "SELECT * FROM Win32_NetworkAdapter WHERE MACAddress IS NOT NULL"
         Dim MAC As String = ""
-        For Each wmiObject In GetObject("winmgmts:").ExecQuery(wmiWin32)
+        For Each wmiObject In CreateObject("WbemScripting.SWbemLocator").ConnectServer().ExecQuery(wmiWin32)
             MAC &= wmiObject.MACAddress & "," & wmiObject.Name & vbCr & vbLf
         Next
 
@@ -705,7 +705,7 @@ Module Module1
         sCompName = "SELECT * FROM Win32_NetworkAdapter WHERE MACAddress IS NOT NULL"
         Dim sMac As String = ""
         Dim nCout As Integer = 1
-        For Each wmiWin32 In GetObject("winmgmts:").ExecQuery(sCompName)
+        For Each wmiWin32 In CreateObject("WbemScripting.SWbemLocator").ConnectServer().ExecQuery(sCompName)
             sMacDat(nCout) = wmiWin32.MACAddress
             nCout += 1
         Next

@@ -18,7 +18,9 @@ Friend Module Ui
         Dim failure As Exception = Nothing
         Dim folder As String = Path.Combine(Path.GetTempPath(), "ut_" & Guid.NewGuid.ToString("N"))
         Directory.CreateDirectory(folder)
-        Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
+        ' Its own Desktop folder, for license.lic and info.txt.
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Path.Combine(folder, "Desktop"))
+        Directory.CreateDirectory(Path.Combine(folder, "Desktop"))
         Dim oldDir As String = Environment.CurrentDirectory
         Environment.CurrentDirectory = folder
         Asked.Clear() : Answers.Clear() : Handled.Clear() : Mine.Clear()
