@@ -23,6 +23,16 @@ Public Class CsvTests
     End Sub
 
     <Fact>
+    Public Sub TemporarySaveWritesLastIniAndATimedCopy()
+        Ui.Run(Sub()
+                   Dim f = Ui.Open(New Form1)
+                   f.Button6.PerformClick()
+                   Assert.StartsWith("STATUS,", File.ReadAllText("Last.ini"))
+                   Assert.StartsWith("STATUS,", File.ReadAllText(Directory.GetFiles(".", "temporary_*.ini").Single()))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub TheWholeSoundSourceComesBackAndIsDrawnThroughExt()
         Ui.Run(Sub()
                    Dim f = Ui.Open(New Form1)
