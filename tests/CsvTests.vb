@@ -1,8 +1,4 @@
 Public Class CsvTests
-    Private Shared Function Bluish(c As Color) As Boolean
-        Return c.B > c.R + 100 AndAlso c.B > c.G + 100
-    End Function
-
     <Fact>
     Public Sub SettingsComeBackWithUtSqrtAndTheCheckBoxes()
         Ui.Run(Sub()
@@ -52,7 +48,7 @@ Public Class CsvTests
                    ' The loaded wave is drawn across the right half of the graph too.
                    Dim right As New Bitmap(f.PictureBox1.Image)
                    right = right.Clone(New Rectangle(right.Width \ 2, 0, right.Width \ 2, right.Height), right.PixelFormat)
-                   Assert.True(Ui.Count(right, AddressOf Bluish) > 100)
+                   Assert.True(Ui.Count(right, AddressOf Ui.Bluish) > 100)
                End Sub)
     End Sub
 

@@ -1,22 +1,15 @@
 Public Class Form1Tests
-    Private Shared Function Bluish(c As Color) As Boolean
-        Return c.B > c.R + 100 AndAlso c.B > c.G + 100
-    End Function
-    Private Shared Function Reddish(c As Color) As Boolean
-        Return c.R > c.B + 100 AndAlso c.R > c.G + 100
-    End Function
-
     <Fact>
     Public Sub LoadDrawsTheWaveAndItsDistributions()
         Ui.Run(Sub()
                    Dim f = Ui.Open(New Form1)
-                   Assert.Equal(0, Ui.Count(f.PictureBox1.Image, AddressOf Bluish))
+                   Assert.Equal(0, Ui.Count(f.PictureBox1.Image, AddressOf Ui.Bluish))
                    f.RadioButton4.Checked = True
                    f.CheckBox6.Checked = True
                    f.CheckBox1.Checked = True
                    f.TextBox2.Text = "8"
-                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Bluish) > 100)
-                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Reddish) > 100)
+                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Ui.Bluish) > 100)
+                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Ui.Reddish) > 100)
                End Sub)
     End Sub
 

@@ -1,8 +1,4 @@
 Public Class HandlerTests
-    Private Shared Function Bluish(c As Color) As Boolean
-        Return c.B > c.R + 100 AndAlso c.B > c.G + 100
-    End Function
-
     <Fact>
     Public Sub ComputeAndDrawEnablesTheInputsOfTheChosenWaveAndRedraws()
         Ui.Run(Sub()
@@ -13,7 +9,7 @@ Public Class HandlerTests
                    f.Button1.PerformClick()
                    Assert.True(f.TextBox19.Enabled)
                    Assert.NotSame(before, f.PictureBox1.Image)
-                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Bluish) > 100)
+                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Ui.Bluish) > 100)
                    f.RadioButton4.Checked = True
                    f.CheckBox1.Checked = True
                    f.Button1.PerformClick()
@@ -98,7 +94,7 @@ Public Class HandlerTests
                    Assert.Equal(sine, Ui.Field(f, "OrgWaveData1"))
                    Assert.NotEqual(sine, Ui.Field(f, "OrgWaveData"))
                    ' Drawn in its own colour, red.
-                   Assert.True(Ui.Count(f.PictureBox1.Image, Function(c) c.R > c.B + 100 AndAlso c.R > c.G + 100) > 100)
+                   Assert.True(Ui.Count(f.PictureBox1.Image, AddressOf Ui.Reddish) > 100)
                End Sub)
     End Sub
 End Class

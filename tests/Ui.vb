@@ -113,6 +113,14 @@ Friend Module Ui
         Handled.Remove(f)
     End Sub
 
+    ''' <summary>The blue of a wave and the red of a distribution, as the graph draws them.</summary>
+    Friend Function Bluish(ByVal c As Color) As Boolean
+        Return c.B > c.R + 100 AndAlso c.B > c.G + 100
+    End Function
+    Friend Function Reddish(ByVal c As Color) As Boolean
+        Return c.R > c.B + 100 AndAlso c.R > c.G + 100
+    End Function
+
     ''' <summary>Counts the pixels of the image that satisfy the test.</summary>
     Friend Function Count(ByVal img As Image, ByVal test As Func(Of Color, Boolean)) As Integer
         Dim bmp As New Bitmap(img)
