@@ -94,30 +94,41 @@ Public Class LicMngrTests
                End Sub)
     End Sub
 
+    ''' <summary>A recorder at name that runs the stand-in at stubs/name and, when it opened the file, keeps its arguments in record.</summary>
+    Private Shared Sub Recorder(ByVal name As String, ByVal record As String)
+        If Path.GetDirectoryName(name) <> "" Then Directory.CreateDirectory(Path.GetDirectoryName(name))
+        File.WriteAllText(name, "#!/bin/sh" & vbLf & "'" & Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../stubs", name)) &
+                          "' ""$@"" && printf '%s' ""$*"" > '" & record & "'" & vbLf)
+        Process.Start("chmod", "+x '" & name & "'").WaitForExit()
+    End Sub
+
     <Fact>
-    Public Sub TheManualBesideTheProgramIsHandedToExplorer()
+    Public Sub TheManualBesideTheProgramIsHandedToExplorerAndWord()
         Ui.Run(Sub()
-                   ' Explorer on PATH: a recorder in front of the stand-in.
-                   Dim record As String = Path.GetFullPath("explorer.txt")
-                   File.WriteAllText("Explorer.exe", "#!/bin/sh" & vbLf & "printf '%s' ""$*"" > '" & record & "'" & vbLf &
-                                     "exec '" & Path.GetFullPath(Path.Combine(AppContext.BaseDirectory, "../../../../stubs/Explorer.exe")) & "' ""$@""" & vbLf)
-                   Shell("chmod +x Explorer.exe", AppWinStyle.Hide, True)
+                   ' Both programs found from the working folder: recorders in front of the stand-ins.
+                   Dim word As String = "C:/Program Files/Microsoft Office/root/Office16/WINWORD.EXE"
+                   Recorder("Explorer.exe", Path.GetFullPath("explorer.txt"))
+                   Recorder(word, Path.GetFullPath("word.txt"))
+                   Process.Start("ln", "-s '" & word & "' '" & word.Replace("/", "\") & "'").WaitForExit()
                    Dim oldPath As String = Environment.GetEnvironmentVariable("PATH")
                    Environment.SetEnvironmentVariable("PATH", Environment.CurrentDirectory & ":" & oldPath)
+                   Dim f = Ui.Open(New Form1)
                    Try
-                       Dim f = Ui.Open(New Form1)
-                       ' Word, the second program it opens, is not on this machine: error 53.
-                       Assert.Throws(Of FileNotFoundException)(Sub() f.Button3.PerformClick())
+                       f.Button3.PerformClick()
                    Finally
                        Environment.SetEnvironmentVariable("PATH", oldPath)
                    End Try
                    Dim manual As String = Path.Combine(My.Application.Info.DirectoryPath, "音速分散減衰の取説_help.mht")
                    Assert.True(File.Exists(manual))
-                   For i = 1 To 100
-                       If File.Exists(record) Then Exit For
-                       Threading.Thread.Sleep(50)
+                   For Each record In {"explorer.txt", "word.txt"}
+                       For i = 1 To 100
+                           If File.Exists(record) AndAlso File.ReadAllText(record) <> "" Then Exit For
+                           Threading.Thread.Sleep(50)
+                       Next
+                       Assert.Equal(manual, File.ReadAllText(record).Replace("\", "/"))
                    Next
-                   Assert.Equal(manual, File.ReadAllText(record).Replace("\", "/"))
+                   Application.DoEvents()
+                   Assert.True(f.Visible And Not f.IsDisposed)
                End Sub)
     End Sub
 End Class
