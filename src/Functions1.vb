@@ -31,6 +31,9 @@ Module Functions1
         ' distributions below follow the same rule.
         If N < 1 Or K < 1 Or m < 1 Or j < 0 Then
             Return -1
+        ElseIf j > K Or j > m Or m - j > N - K Then
+            ' An outcome that can't be drawn has probability 0.
+            Return 0
         Else
             Return Combination(K, j) * Combination(N - K, m - j) / Combination(N, m)
         End If
@@ -38,6 +41,8 @@ Module Functions1
     Public Function LogNormalDistribution(ByVal u As Double, ByVal x As Double, s As Double) As Double
         If x < 0 Or s <= 0 Then
             Return -1
+        ElseIf x = 0 Then
+            Return 0
         Else
             Return 1 / (Math.Sqrt(2 * Math.PI) * s * x) * Math.Exp(-1 * (Math.Log(x) - u) ^ 2 / (2 * s * s))
         End If
@@ -57,7 +62,7 @@ Module Functions1
         End If
     End Function
     Public Function PoisonDistribution(ByVal R As Double, ByVal x As Double) As Double
-        If R < 1 Or x < 0 Then
+        If R < 0 Or x < 0 Then
             Return -1
         Else
             ' The loop bound in Factproal converts x to Integer by rounding, so a fractional x is
@@ -113,7 +118,7 @@ Module Functions1
     Public Function Factorial(ByVal aNumber As Double) As Double
         ' The input is floored first, so Factorial(4.7) returns 24.
         aNumber = Math.Floor(aNumber)
-        If aNumber < 0 Then Factorial = -1
+        If aNumber < 0 Then Return -1
         If aNumber = 0 Then
             Factorial = 1
         Else
@@ -526,10 +531,10 @@ Module Functions1
                         If x(i + DD) < -1.35 Then x(i + DD) = -1.35
                     Else
                         ' Square Pulse without Overshoot
-                        If MRTR <> 0 And i <= MRTR Then
+                        If MRTR <> 0 And i < MRTR Then
                             x(i + DD) = x(i + DD) - 1 * i / MRTR
                         End If
-                        If i > MRTR And i < Int(Duty * M) Then
+                        If i >= MRTR And i < Int(Duty * M) Then
                             x(i + DD) = x(i + DD) - 1
                         End If
                         If MRTF <> 0 And i >= Int(Duty * M) And i < Int(Duty * M) - 1 + MRTF Then
@@ -576,9 +581,8 @@ Module Functions1
                     End If
                 Next i
             Case "EXP"
-                ' The loop writes x(DD) through x(MW + 2·DD - 1), so its length depends on DD as
-                ' well as MW.
-                For i = 0 To MW + DD - 1
+                ' The loop writes x(DD) through x(MW + DD - 1).
+                For i = 0 To MW - 1
                     x(i + DD) = x(i + DD) + Math.Exp(-A * (i) / M)
                 Next i
             ' EXPSIN
@@ -642,12 +646,11 @@ Module Functions1
         '---------------------------------------------------------------
         If s = "RECT" Then
             For j = -DW To DW
-                ' The 2·DW+1 weights sum to 1 + 1/(2·DW), e.g. 1.1 for DW = 5, and DW = 0 divides
-                ' by zero here and in INTEG.
-                RCW(DW + j) = 0.5 / DW
+                ' The 2·DW+1 weights sum to 1. DW = 0 divides by zero in INTEG.
+                RCW(DW + j) = 1 / (2 * DW + 1)
             Next j
         ElseIf s = "SAVGO" Then
-            Dim fAve As Double = 4 * DW ^ 2 - 1 + (2 * DW + 3) / 3
+            Dim fAve As Double = (4 * DW ^ 2 - 1) * (2 * DW + 3) / 3
             For j = -DW To DW
                 RCW(DW + j) = (3 * DW * (DW + 1) - 1 - 5 * (j ^ 2)) / fAve
             Next j

@@ -68,50 +68,53 @@ Module Module1
         Dim k As Double
         Dim s1 As String
 
+        ' The prefix is the first character after the number, so a unit's letters (the m of km,
+        ' the z of Hz) are not taken for one, and da is tried before d.
+        Dim sP As String = s.TrimStart("0123456789.+- ".ToCharArray())
         'm,μ,n,p,f,a,z,y 
-        If InStr(s, "d") > 0 Then
+        If InStr(sP, "da") = 1 Then
+            k = 10 : s1 = Val(Mid(s, 1, InStr(s, "da") - 1)) 'da
+        ElseIf InStr(sP, "d") = 1 Then
             k = 0.1 : s1 = Val(Mid(s, 1, InStr(s, "d") - 1))
-        ElseIf InStr(s, "c") > 0 Then
+        ElseIf InStr(sP, "c") = 1 Then
             k = 0.01 : s1 = Val(Mid(s, 1, InStr(s, "c") - 1))
-        ElseIf InStr(s, "m") > 0 Then
+        ElseIf InStr(sP, "m") = 1 Then
             k = 0.001 : s1 = Val(Mid(s, 1, InStr(s, "m") - 1)) 'm
-        ElseIf InStr(s, "μ") > 0 Then
+        ElseIf InStr(sP, "μ") = 1 Then
             k = 0.000001 : s1 = Val(Mid(s, 1, InStr(s, "μ") - 1)) 'μ
-        ElseIf InStr(s, "u") > 0 Then
+        ElseIf InStr(sP, "u") = 1 Then
             k = 0.000001 : s1 = Val(Mid(s, 1, InStr(s, "u") - 1)) 'u
-        ElseIf InStr(s, "n") > 0 Then
+        ElseIf InStr(sP, "n") = 1 Then
             k = 0.000000001 : s1 = Val(Mid(s, 1, InStr(s, "n") - 1)) 'Nano
-        ElseIf InStr(s, "p") > 0 Then
+        ElseIf InStr(sP, "p") = 1 Then
             k = 0.000000000001 : s1 = Val(Mid(s, 1, InStr(s, "p") - 1)) 'Pico
-        ElseIf InStr(s, "f") > 0 Then
+        ElseIf InStr(sP, "f") = 1 Then
             k = 0.000000000000001 : s1 = Val(Mid(s, 1, InStr(s, "f") - 1)) 'Femto
-        ElseIf InStr(s, "a") > 0 Then
+        ElseIf InStr(sP, "a") = 1 Then
             k = 0.000000000000000001 : s1 = Val(Mid(s, 1, InStr(s, "a") - 1)) 'Atto
-        ElseIf InStr(s, "z") > 0 Then
+        ElseIf InStr(sP, "z") = 1 Then
             k = 0.000000000000000000001 : s1 = Val(Mid(s, 1, InStr(s, "z") - 1)) 'Zepto
-        ElseIf InStr(s, "y") > 0 Then
+        ElseIf InStr(sP, "y") = 1 Then
             k = 0.000000000000000000000001 : s1 = Val(Mid(s, 1, InStr(s, "y") - 1)) 'Yocto
 
             'm,μ,n,p,f,a,z,y 
-        ElseIf InStr(s, "da") > 0 Then
-            k = 10 : s1 = Val(Mid(s, 1, InStr(s, "da") - 1)) 'da
-        ElseIf InStr(s, "h") > 0 Then
+        ElseIf InStr(sP, "h") = 1 Then
             k = 100 : s1 = Val(Mid(s, 1, InStr(s, "h") - 1)) 'Hect or Hemi
-        ElseIf InStr(s, "k") > 0 Then
+        ElseIf InStr(sP, "k") = 1 Then
             k = 1000 : s1 = Val(Mid(s, 1, InStr(s, "k") - 1)) 'Kilo
-        ElseIf InStr(s, "M") > 0 Then
+        ElseIf InStr(sP, "M") = 1 Then
             k = 1000000 : s1 = Val(Mid(s, 1, InStr(s, "M") - 1)) 'Mega
-        ElseIf InStr(s, "G") > 0 Then
+        ElseIf InStr(sP, "G") = 1 Then
             k = 1000000000 : s1 = Val(Mid(s, 1, InStr(s, "G") - 1)) 'Giga
-        ElseIf InStr(s, "T") > 0 Then
+        ElseIf InStr(sP, "T") = 1 Then
             k = 1000000000000 : s1 = Val(Mid(s, 1, InStr(s, "T") - 1)) 'Tera
-        ElseIf InStr(s, "P") > 0 Then
+        ElseIf InStr(sP, "P") = 1 Then
             k = 1000000000000000 : s1 = Val(Mid(s, 1, InStr(s, "P") - 1)) 'Peta
-        ElseIf InStr(s, "E") > 0 Then
+        ElseIf InStr(sP, "E") = 1 Then
             k = 1000000000000000000 : s1 = Val(Mid(s, 1, InStr(s, "E") - 1)) 'Exa
-        ElseIf InStr(s, "Z") > 0 Then
+        ElseIf InStr(sP, "Z") = 1 Then
             k = 1.0E+21 : s1 = Val(Mid(s, 1, InStr(s, "Z") - 1)) 'Zetta
-        ElseIf InStr(s, "Y") > 0 Then
+        ElseIf InStr(sP, "Y") = 1 Then
             k = 1.0E+24 : s1 = Val(Mid(s, 1, InStr(s, "Y") - 1)) 'Yotta
         Else : k = 1 : s1 = s
         End If
@@ -180,7 +183,7 @@ Module Module1
         Dim i As Long
         y(0) = x(0)    'x[i]は入力データ,y[i]は出力結果
         For i = 1 To iDataNo - 1
-            y(i) = x(i) - RCfactor * y(i - 1) - (1 - RCfactor) * x(i)
+            y(i) = x(i) - RCfactor * (x(i - 1) - y(i - 1)) - (1 - RCfactor) * x(i)
         Next
     End Sub
 
@@ -202,7 +205,7 @@ Module Module1
                 End If
             Next j
 
-            Data(i) = y / RCfactor / SumN
+            Data(i) = y / SumN
         Next i
     End Sub
 
@@ -219,7 +222,7 @@ Module Module1
         If Avefactor > 0 Then
             For i = iWaveLength - Avefactor To Avefactor Step -1
                 Dy = 0
-                For k = 0 To Avefactor
+                For k = 0 To Avefactor - 1
                     Dy += Data(i - k)
                 Next k
                 Data(i) = Dy / Avefactor
@@ -241,7 +244,7 @@ Module Module1
 
         r1 = DateAndTime.Timer
         r2 = r1 + DelayTime
-        If r1 > 86400 Then  '一日を越える
+        If r2 > 86400 Then  '一日を越える
             r2 -= 86400
             Do While DateAndTime.Timer > r1
                 System.Windows.Forms.Application.DoEvents()
@@ -865,22 +868,22 @@ error001:
         Return Math.Atan(-X / Math.Sqrt(-X * X + 1)) + 2 * Math.Atan(1)
     End Function
     Public Function Arcsec(ByVal X As Double) As Double
-        Return Math.Atan(X / Math.Sqrt(X * X - 1)) + Math.Sign(X - 1) * (2 * Math.Atan(1))
+        Return 2 * Math.Atan(1) - Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1))
     End Function
     Public Function sArcsec(ByVal X As Single) As Single
-        Return Math.Atan(X / Math.Sqrt(X * X - 1)) + Math.Sign(X - 1) * (2 * Math.Atan(1))
+        Return 2 * Math.Atan(1) - Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1))
     End Function
     Public Function Arccosec(ByVal X As Double) As Double
-        Return Math.Atan(X / Math.Sqrt(X * X - 1)) + (Math.Sign(X) - 1) * (2 * Math.Atan(1))
+        Return Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1))
     End Function
     Public Function sArccosec(ByVal X As Single) As Single
-        Return Math.Atan(X / Math.Sqrt(X * X - 1)) + (Math.Sign(X) - 1) * (2 * Math.Atan(1))
+        Return Math.Atan(Math.Sign(X) / Math.Sqrt(X * X - 1))
     End Function
     Public Function Arccotan(ByVal X As Double) As Double
-        Return Math.Atan(X) + 2 * Math.Atan(1)
+        Return -Math.Atan(X) + 2 * Math.Atan(1)
     End Function
     Public Function sArccotan(ByVal X As Single) As Single
-        Return Math.Atan(X) + 2 * Math.Atan(1)
+        Return -Math.Atan(X) + 2 * Math.Atan(1)
     End Function
     Public Function LogN(ByVal X As Double, ByVal n As Single) As Double
         Return Math.Log(X) / Math.Log(n)
@@ -1035,7 +1038,7 @@ error001:
 
     'ガウス分布
     Public Function GaussDistribution(ByVal x As Double, ByVal m As Double, ByVal t2 As Double) As Double
-        GaussDistribution = 1 / (Math.Sqrt(2 * Math.PI) * t2) * Math.Exp(-(x - m) ^ 2 / 2 / t2)
+        GaussDistribution = 1 / Math.Sqrt(2 * Math.PI * t2) * Math.Exp(-(x - m) ^ 2 / 2 / t2)
     End Function
 
     Public Function test(ByVal x As Double) As Double
@@ -1044,7 +1047,7 @@ error001:
 
     'R_J_Potential
     Public Function R_J_Potential(ByVal r As Double, ByVal r0 As Double, ByVal e As Double)
-        Return 4 * e * ((r0 / r) ^ 6 - (r0 / r) ^ 12)
+        Return 4 * e * ((r0 / r) ^ 12 - (r0 / r) ^ 6)
     End Function
 
     'R_J_Potential_Force
