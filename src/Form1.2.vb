@@ -44,7 +44,7 @@ Partial Public Class Form1
         ' Uppercasing makes the check case-insensitive, e.g. "x.jpg" gives ".JPG". A path with no
         ' extension gives "" and is refused.
         wExtension = wExtension.ToUpper
-        If wExtension <> ".BMP" And wExtension <> ".JPG" And wExtension <> ".JPEG" And wExtension <> ".TIF" And wExtension <> ".PNG" Then
+        If wExtension <> ".BMP" And wExtension <> ".JPG" And wExtension <> ".JPEG" And wExtension <> ".GIF" And wExtension <> ".TIF" And wExtension <> ".TIFF" And wExtension <> ".PNG" Then
             MsgBox("ｴｸｽﾃﾝｼｮﾝが不正です！", , "注意")
             GoTo 再入力
         End If
@@ -65,7 +65,13 @@ Partial Public Class Form1
         ' missing, so a full path is needed.
         wDir = Path.GetDirectoryName(wCurDir)
         If Directory.Exists(wDir) = True Then
-            PictureBox1.Image.Save(wCurDir)
+            ' The file is written in the format its extension names.
+            Dim wFormat As Imaging.ImageFormat = Imaging.ImageFormat.Jpeg
+            If wExtension = ".BMP" Then wFormat = Imaging.ImageFormat.Bmp
+            If wExtension = ".GIF" Then wFormat = Imaging.ImageFormat.Gif
+            If wExtension = ".TIF" Or wExtension = ".TIFF" Then wFormat = Imaging.ImageFormat.Tiff
+            If wExtension = ".PNG" Then wFormat = Imaging.ImageFormat.Png
+            PictureBox1.Image.Save(wCurDir, wFormat)
             MsgBox("画像を" + vbCrLf +
                     wCurDir + vbCrLf + " として保存しました。", , "情報")
             ' Stored only after a successful save, so a refused or failed path is not offered next
@@ -281,14 +287,17 @@ Partial Public Class Form1
     Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         ' The help file must sit beside the executable. It is opened twice, once through Explorer
         ' and once with the word processor at a fixed install path; the two launches do not depend
-        ' on each other.
+        ' on each other: a program that is missing is reported after both were tried. The path is
+        ' quoted, so a folder name with spaces stays one argument.
         Dim veritas As Integer
         Dim sCommand As String
-        veritas = Shell("Explorer.exe " + My.Application.Info.DirectoryPath _
-             + "\音速分散減衰の取説_help.mht", AppWinStyle.NormalFocus)
-        sCommand = "C:\Program Files\Microsoft Office\root\Office16\WINWORD.EXE " +
-                                   My.Application.Info.DirectoryPath + "\音速分散減衰の取説_help.mht"
+        On Error Resume Next
+        veritas = Shell("Explorer.exe """ + My.Application.Info.DirectoryPath _
+             + "\音速分散減衰の取説_help.mht""", AppWinStyle.NormalFocus)
+        sCommand = "C:\Program Files\Microsoft Office\root\Office16\WINWORD.EXE """ +
+                                   My.Application.Info.DirectoryPath + "\音速分散減衰の取説_help.mht"""
         veritas = Shell(sCommand, AppWinStyle.NormalFocus)
+        If Err.Number <> 0 Then MsgBox(Err.Description, , "取説")
     End Sub
 
     ''' <summary>
@@ -328,8 +337,8 @@ Partial Public Class Form1
                     .AddExtension = True 'auto add extension
 
                     If .ShowDialog() = Windows.Forms.DialogResult.OK Then
-                        ' The comparison is exact and lowercase, so "data.CSV" is refused.
-                        If Path.GetExtension(.FileName) = ".csv" Then
+                        ' The comparison ignores case, so "data.CSV" is taken too.
+                        If LCase(Path.GetExtension(.FileName)) = ".csv" Then
                             sSelectedFile = .FileName
                         Else
                             MsgBox("Can be use CSV only", , "Caution")

@@ -46,7 +46,7 @@ Partial Public Class Form1
 
                 End If
                 If .ShowDialog() = DialogResult.OK Then
-                    If System.IO.Path.GetExtension(.FileName) = ".csv" Then
+                    If LCase(System.IO.Path.GetExtension(.FileName)) = ".csv" Then
                         FileData = .FileName
                     Else
                         MsgBox("Please select data file", MsgBoxStyle.OkOnly, "Caution")
@@ -103,7 +103,7 @@ Partial Public Class Form1
                 valdata = Mid(Data, 1, InStr(Data, vbCrLf) - 1)
                 Data = Mid(Data, InStr(Data, vbCrLf) + 2)
                 iExtDistributionWidth = Val(valdata)
-                ReDim OrgDistForm(iExtDistributionWidth)
+                ReDim ExtOrgDistForm(iExtDistributionWidth)
 
                 For i = 0 To iExtDistributionWidth - 1
                     Data = Mid(Data, InStr(Data, ",") + 1)
@@ -186,7 +186,7 @@ Partial Public Class Form1
         If Value(21) <> " " Then TextBox21.Text = Value(21)
         If Value(22) <> " " Then TextBox22.Text = Value(22)
         If Value(23) <> " " Then TextBox23.Text = Value(23)
-        If Value(23) <> " " Then TextBox24.Text = Value(24)
+        If Value(24) <> " " Then TextBox24.Text = Value(24)
         If Value(59) <> " " Then ImageFileName = Value(59)
         ' Else binds to the inner If. A single-space field leaves the box as it is, and any text
         ' other than "ON" clears it.

@@ -43,6 +43,7 @@ Partial Public Class Form1
         If Val(TextBox3.Text) < 1.0 Then
             MsgBox("粒子寸法＝計算ﾋﾟｯﾁが小さすぎます！！", vbOKOnly, "修正勧告")
             Cursor = Cursors.Default
+            g.Dispose() : fnt.Dispose() : pic.Dispose()
             Return
         Else
             ' The pitch sets the samples per wavelength, for example pitch 10 gives 1000 / 10 =
@@ -249,6 +250,7 @@ Partial Public Class Form1
             If sngPlus = 0 Then
                 MsgBox("DATA VALUE ERROR!!#1")
                 Cursor = Cursors.Default
+                g.Dispose() : fnt.Dispose() : pic.Dispose()
                 Return
             End If
 
@@ -280,6 +282,7 @@ Partial Public Class Form1
             If sngPlus = 0 Then
                 MsgBox("DATA VALUE ERROR!!#1")
                 Cursor = Cursors.Default
+                g.Dispose() : fnt.Dispose() : pic.Dispose()
                 Return
             End If
 
@@ -327,6 +330,7 @@ Partial Public Class Form1
             If sngPlus = 0 Then
                 MsgBox("DATA VALUE ERROR!!#1")
                 Cursor = Cursors.Default
+                g.Dispose() : fnt.Dispose() : pic.Dispose()
                 Return
             End If
 
@@ -378,6 +382,7 @@ Partial Public Class Form1
             If sngPlus = 0 Then
                 MsgBox("DATA VALUE ERROR!!#1")
                 Cursor = Cursors.Default
+                g.Dispose() : fnt.Dispose() : pic.Dispose()
                 Return
             End If
 
@@ -494,13 +499,13 @@ Partial Public Class Form1
                     OrgWaveData(j) *= CSng(1 - Abs(sngTempRefl))
                 Next
 
+                Dim OrgWaveDataDirect() As Single = OrgWaveData.Clone()
                 For i = 1 To iTempAtt
-                    ' Running backward means OrgWaveData(j - iTempPath) still holds its value from
-                    ' before this pass. The index stays non-negative because j must exceed
-                    ' iTempPath × i.
+                    ' Echo i is the direct wave i paths later, times r^i. The index stays
+                    ' non-negative because j must exceed iTempPath × i.
                     For j = iWaveTotalData - 1 To 0 Step -1
                         If j > iTempPath * i Then
-                            OrgWaveData(j) += OrgWaveData(j - iTempPath) * (sngTempRefl ^ i)
+                            OrgWaveData(j) += OrgWaveDataDirect(j - iTempPath * i) * (sngTempRefl ^ i)
                         Else
                             OrgWaveData(j) = OrgWaveData(j)
                         End If
@@ -627,7 +632,7 @@ aaa:
 
         ElseIf RadioButton7.Checked Then
             '外部データ利用
-            For i = 0 To (iDistributionHight - 1)
+            For i = 0 To (Min(iDistributionHight, iExtDistributionWidth) - 1)
                 OrgDistForm(i) = ExtOrgDistForm(i)
             Next
         End If
@@ -645,6 +650,7 @@ aaa:
         If sngMaxDistValue < 0.01 Then
             MsgBox("DATA ERROR!!#2" & vbCrLf & "分散の最大が0.0１以下です")
             Cursor = Cursors.Default
+            g.Dispose() : fnt.Dispose() : pic.Dispose()
             Return
         End If
 
@@ -981,7 +987,7 @@ aaa:
         '===========================================================
         If CheckBox3.Checked Or CheckBox17.Checked Then
             For g1 = 0 To iNoOfGraph - 1
-                For l = 0 To iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g1 + 1)) - 2
+                For l = 0 To iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g1 + 1)) - 1
                     '結果波
                     For j = 0 To iWaveTotalData - 1
                         If j + l < iWaveTotalData Then
@@ -1085,12 +1091,16 @@ aaa:
 
 
         ' The bitmap is handed to the picture box as its image, so it is kept while the graphics
-        ' object and font are released.
+        ' object, font, brush and pens are released, and the image it replaces is released too.
+        Dim picOld As Image = PictureBox1.Image
         PictureBox1.Image = pic
+        If picOld IsNot Nothing Then picOld.Dispose()
 
 
         fnt.Dispose()
         g.Dispose()
+        sb.Dispose() : pn0.Dispose() : pn0l.Dispose() : pn0dk.Dispose() : pn1.Dispose() : pn1a.Dispose() : pn1b.Dispose() : pn1c.Dispose() : pn1d.Dispose()
+        pn2.Dispose() : pn2a.Dispose() : pn2b.Dispose() : pn2bt.Dispose() : pn3.Dispose() : pn3a.Dispose() : pn3b.Dispose() : pn4.Dispose()
 
         Cursor = Cursors.Default
     End Sub

@@ -936,7 +936,7 @@ Partial Class Form1
         'Label23
         '
         Me.Label23.AutoSize = True
-        Me.Label23.Location = New System.Drawing.Point(702, 72)
+        Me.Label23.Location = New System.Drawing.Point(82, 72)
         Me.Label23.Name = "Label23"
         Me.Label23.Size = New System.Drawing.Size(65, 12)
         Me.Label23.TabIndex = 44

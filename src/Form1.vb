@@ -343,15 +343,15 @@ Partial Public Class Form1
 
     End Sub
     ''' <summary>
-    ''' When CheckBox21 is checked, TextBox4 and TextBox12 are bounded by CInt(0.1 * TextBox3) and
-    ''' that times 10000. For example, TextBox3 = 1000 gives 100 to 1,000,000, and TextBox3 = 15
-    ''' gives 2 to 20,000. CInt rounds half to even, so TextBox3 from 1 to 5 gives bounds of 0 and
-    ''' 0, and both boxes are forced to "0".
+    ''' When CheckBox21 is checked, TextBox4 and TextBox12 are bounded by CInt(0.1 * TextBox3), at
+    ''' least 1, and that times 10000. For example, TextBox3 = 1000 gives 100 to 1,000,000, and
+    ''' TextBox3 = 15 gives 2 to 20,000. CInt rounds half to even, so TextBox3 from 1 to 14 gives
+    ''' 1 to 10,000.
     ''' </summary>
     Private Sub CheckTextBox4_12()
         Dim iValTmp As Integer '1000波以下
         Dim iValTmp10000 As Integer
-        iValTmp = CInt(0.1 * Val(TextBox3.Text))   '対応する値を格納
+        iValTmp = Math.Max(1, CInt(0.1 * Val(TextBox3.Text)))   '対応する値を格納
         iValTmp10000 = iValTmp * 10000      '1万波以下の値を格納 10,000波を越えた時のデータ長はMem上の制約?から、制限　　波長1000波X10偏移分から1万偏移目のデータ長は？ ＞　10万
         If (CheckBox21.Checked = True) Then
 
@@ -408,7 +408,7 @@ Partial Public Class Form1
         Dim iValTmp As Integer '1000波以下
         Dim iValTmp10000 As Integer
         ' These bounds repeat the calculation in CheckTextBox4_12 and must stay the same as it.
-        iValTmp = CInt(0.1 * Val(TextBox3.Text))   '対応する値を格納
+        iValTmp = Math.Max(1, CInt(0.1 * Val(TextBox3.Text)))   '対応する値を格納
         iValTmp10000 = iValTmp * 10000      '1万波以下の値を格納 10,000波を越えた時のデータ長はMem上の制約?から、制限　　波長1000波X10偏移分から1万偏移目のデータ長は？ ＞　10万
 
         If (CheckBox21.Checked = True) Then
@@ -423,7 +423,7 @@ Partial Public Class Form1
         If (bStartUp = True) Then Exit Sub   '初期化中
         Dim iValTmp As Integer '1000波以下
         Dim iValTmp10000 As Integer
-        iValTmp = CInt(0.1 * Val(TextBox3.Text))   '対応する値を格納
+        iValTmp = Math.Max(1, CInt(0.1 * Val(TextBox3.Text)))   '対応する値を格納
         iValTmp10000 = iValTmp * 10000      '1万波以下の値を格納 10,000波を越えた時のデータ長はMem上の制約?から、制限　　波長1000波X10偏移分から1万偏移目のデータ長は？ ＞　10万
 
         If (CheckBox21.Checked = True) Then
@@ -632,7 +632,7 @@ Partial Public Class Form1
         If (bStartUp = True) Then Exit Sub   '初期化中
         Dim iValTmp As Integer '1000波以下
         Dim iValTmp10000 As Integer
-        iValTmp = CInt(0.1 * Val(TextBox3.Text))   '対応する値を格納
+        iValTmp = Math.Max(1, CInt(0.1 * Val(TextBox3.Text)))   '対応する値を格納
         iValTmp10000 = iValTmp * 10000      '1万波以下の値を格納 10,000波を越えた時のデータ長はMem上の制約?から、制限　　波長1000波X10偏移分から1万偏移目のデータ長は？ ＞　10万
 
         If (CheckBox21.Checked = True) Then
@@ -645,7 +645,7 @@ Partial Public Class Form1
         If (bStartUp = True) Then Exit Sub   '初期化中
         Dim iValTmp As Integer '1000波以下
         Dim iValTmp10000 As Integer
-        iValTmp = CInt(0.1 * Val(TextBox3.Text))   '対応する値を格納
+        iValTmp = Math.Max(1, CInt(0.1 * Val(TextBox3.Text)))   '対応する値を格納
         iValTmp10000 = iValTmp * 10000      '1万波以下の値を格納 10,000波を越えた時のデータ長はMem上の制約?から、制限　　波長1000波X10偏移分から1万偏移目のデータ長は？ ＞　10万
 
         If (CheckBox21.Checked = True) Then
@@ -810,9 +810,8 @@ Partial Public Class Form1
     Private Sub TextBox19_TextChanged(sender As Object, e As EventArgs) Handles TextBox19.TextChanged
         If (bStartUp = True) Then Exit Sub   '初期化中
 
-        If (Val(TextBox19.Text) < 0) Then
-            ' A negative value becomes 0.001, but a typed 0 passes unchanged. The wheel and keys
-            ' stop at 0.001.
+        If (Val(TextBox19.Text) < 0.001) Then
+            ' A value below 0.001, 0 included, becomes 0.001, where the wheel and keys stop too.
             TextBox19.Text = "0.001"
         End If
         If (Val(TextBox19.Text) > 10) Then

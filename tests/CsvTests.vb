@@ -66,6 +66,17 @@ Public Class CsvTests
                    f.TextBox1.Text = "3"
                    Assert.Empty(Ui.Asked)
                    Assert.Equal(label, f.Label11.Text)
+                   ' Wider than the window's own distribution arrays, with its peak at 1200.
+                   File.WriteAllText("wide.csv", "DISTRIBUTE SOURCE,Velocity Distribution" & vbCrLf & "Data Length =,1500" & vbCrLf &
+                       String.Concat(Enumerable.Range(0, 1500).Select(Function(i) i & "," & If(i = 1200, "1", "0") & vbCrLf)) & "Last Data =,")
+                   f.TextBox8.Text = "1"
+                   Ui.Invoke(f, "DataOpen", "DISTRIBUTE SOURCE", Path.GetFullPath("wide.csv"))
+                   f.TextBox4.Text = "1500"
+                   Assert.Equal("S=1.00 Max=1.00", f.Label11.Text)
+                   ' Wider than the loaded one: the rest stays zero.
+                   f.TextBox4.Text = "1600"
+                   Assert.Equal("S=1.00 Max=1.00", f.Label11.Text)
+                   Assert.Empty(Ui.Asked)
                End Sub)
     End Sub
 

@@ -33,6 +33,39 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub EchoIIsTheDirectWaveIPathsLaterTimesRToTheI()
+        Ui.Run(Sub()
+                   Dim f = Ui.Open(New Form1)
+                   f.RadioButton4.Checked = True
+                   f.TextBox21.Text = "0"
+                   Dim direct As Single() = CType(Ui.Field(f, "OrgWaveData"), Single()).Clone()
+                   f.TextBox21.Text = "-0.5"
+                   Dim wave As Single() = Ui.Field(f, "OrgWaveData")
+                   Dim total As Integer = Ui.Field(f, "iWaveTotalData")
+                   Dim path As Integer = CInt(2 * Val(f.TextBox20.Text) * Ui.Field(f, "iDataNoInOneWave"))
+                   For j = 0 To total - 1
+                       Dim expected As Double = 0.5 * direct(j)
+                       For i = 1 To Math.Min(Math.Min(50, total \ path), (j - 1) \ path)
+                           expected += 0.5 * direct(j - path * i) * (-0.5) ^ i
+                       Next
+                       Assert.True(Math.Abs(expected - wave(j)) < 0.0001, j.ToString)
+                   Next
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub WidthsInPercentKeepAtLeastOneWithAFinePitch()
+        Ui.Run(Sub()
+                   Dim f = Ui.Open(New Form1)
+                   f.CheckBox21.Checked = True
+                   f.TextBox4.Text = "5"
+                   f.TextBox3.Text = "3"
+                   Assert.Equal("5", f.TextBox4.Text)
+                   Assert.Empty(Ui.Asked)
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub SetColorsAppliesTheAlphaAndShowsTheColours()
         Ui.Run(Sub()
                    Dim f As New Form1

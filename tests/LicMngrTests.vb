@@ -127,6 +127,12 @@ Public Class LicMngrTests
                        Next
                        Assert.Equal(manual, File.ReadAllText(record).Replace("\", "/"))
                    Next
+                   ' Without Word the manual is still handed to Explorer, and the missing program is told.
+                   Directory.Delete("C:", True)
+                   File.Delete(word.Replace("/", "\"))
+                   Ui.Answer(Ui.Click("OK"))
+                   f.Button3.PerformClick()
+                   Assert.StartsWith("取説", Ui.Asked(0))
                    Application.DoEvents()
                    Assert.True(f.Visible And Not f.IsDisposed)
                End Sub)
