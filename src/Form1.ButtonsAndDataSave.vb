@@ -211,9 +211,9 @@ Partial Public Class Form1
     ''' </summary>
     Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         If bStartUp = True Then Exit Sub
-        WaveRadiobuttonCheckBboxEnableControl()
-        DistRadiobuttonCheckBboxEnableControl()
-        CheckBbox9EnableControl()
+        WaveRadiobuttonCheckBoxEnableControl()
+        DistRadiobuttonCheckBoxEnableControl()
+        CheckBox9EnableControl()
         CheckBox19.Enabled = CheckBox1.Checked
         CheckBox18.Enabled = CheckBox3.Checked
         DrawAll()
@@ -792,7 +792,7 @@ errDMB:
     End Sub
 
     '波形の種類で使う入力だけを有効にする
-    Private Sub WaveRadiobuttonCheckBboxEnableControl()
+    Private Sub WaveRadiobuttonCheckBoxEnableControl()
         TextBox9.Enabled = RadioButton5.Checked Or RadioButton6.Checked Or RadioButton8.Checked Or RadioButton9.Checked Or RadioButton10.Checked
         TextBox15.Enabled = RadioButton8.Checked Or RadioButton9.Checked Or RadioButton10.Checked
         TextBox16.Enabled = TextBox15.Enabled
@@ -802,7 +802,7 @@ errDMB:
     End Sub
 
     '分散の種類で使う入力だけを有効にする
-    Private Sub DistRadiobuttonCheckBboxEnableControl()
+    Private Sub DistRadiobuttonCheckBoxEnableControl()
         TextBox6.Enabled = RadioButton1.Checked Or RadioButton2.Checked
         CheckBox8.Enabled = TextBox6.Enabled
         TextBox5.Enabled = TextBox6.Enabled And CheckBox8.Checked
@@ -811,7 +811,7 @@ errDMB:
         TextBox13.Enabled = TextBox5.Enabled
     End Sub
 
-    Private Sub CheckBbox9EnableControl()
+    Private Sub CheckBox9EnableControl()
         TextBox14.Enabled = CheckBox9.Checked
     End Sub
 End Class

@@ -8,12 +8,12 @@ Partial Public Class Form1
     ''' </summary>
     Private Sub DataOpen(ByVal type As String, ByVal sFileName As String)
         On Error GoTo Err1 : Dim F As Integer
-        Dim FileData As String = ""
+        Dim sSelectedFile As String = ""
         Dim Data As String
         Dim Value() As String, valuename() As String
         Dim valdata As String
         If sFileName <> "" Then
-            FileData = sFileName
+            sSelectedFile = sFileName
         Else
 
             With OpenFileDialog1
@@ -47,7 +47,7 @@ Partial Public Class Form1
                 End If
                 If .ShowDialog() = DialogResult.OK Then
                     If LCase(System.IO.Path.GetExtension(.FileName)) = ".csv" Then
-                        FileData = .FileName
+                        sSelectedFile = .FileName
                     Else
                         MsgBox("Please select data file", MsgBoxStyle.OkOnly, "Caution")
                         Exit Sub
@@ -56,12 +56,12 @@ Partial Public Class Form1
             End With
         End If
         ' The path is empty when the dialog was cancelled.
-        If FileData = "" Then Me.Cursor = Cursors.Default : Exit Sub
+        If sSelectedFile = "" Then Me.Cursor = Cursors.Default : Exit Sub
         ReDim Value(131) : ReDim valuename(131)
         If type = "SETTING" Or type = "STATUS" Or type = "SOUND SOURCE" Or type = "DISTRIBUTE SOURCE" Then
-            Data = My.Computer.FileSystem.ReadAllText(FileData)
+            Data = My.Computer.FileSystem.ReadAllText(sSelectedFile)
         Else
-            Data = My.Computer.FileSystem.ReadAllText(FileData, System.Text.Encoding.ASCII)
+            Data = My.Computer.FileSystem.ReadAllText(sSelectedFile, System.Text.Encoding.ASCII)
         End If
         Me.Cursor = Cursors.WaitCursor
         If type = "SETTING" Or type = "STATUS" Or type = "SOUND SOURCE" Or type = "DISTRIBUTE SOURCE" Then
@@ -250,7 +250,7 @@ Partial Public Class Form1
             SetColors()
 
         End If
-        Me.Text = MeText & Shorten(FileData)
+        Me.Text = MeText & Shorten(sSelectedFile)
         DrawAll()
 
 EndProc:

@@ -37,7 +37,7 @@ Partial Public Class Form1
         Dim pn3b As New Pen(ColorDistribution2, 2)
         Dim pn4 As New Pen(ColorOrgDistribution, 3)
 
-        Dim sngUnitArray As Integer
+        Dim iUnitArray As Integer
         ' Val yields 0 for empty or non-numeric text, so a blank pitch also lands here. A pitch
         ' below 1 would make the samples per wavelength exceed 1000.
         If Val(TextBox3.Text) < 1.0 Then
@@ -48,11 +48,11 @@ Partial Public Class Form1
         Else
             ' The pitch sets the samples per wavelength, for example pitch 10 gives 1000 / 10 =
             ' 100 samples per wavelength.
-            sngUnitArray = CInt(Val(TextBox3.Text))
+            iUnitArray = CInt(Val(TextBox3.Text))
         End If
 
         '1st Data No In One Wave
-        iDataNoInOneWave = CInt(1000 / sngUnitArray)
+        iDataNoInOneWave = CInt(1000 / iUnitArray)
         'Distribution Data
         Dim iDistHight, iDistributionHight As Integer
 
@@ -292,7 +292,7 @@ Partial Public Class Form1
 
         ElseIf RadioButton8.Checked Then
             'For Fractal Analysis
-            Dim intDumpStart As Single = CSng(Val(TextBox9.Text) * iDataNoInOneWave)
+            Dim sngDumpStart As Single = CSng(Val(TextBox9.Text) * iDataNoInOneWave)
             Dim sngThinRate As Single = CSng(Val(TextBox15.Text))
             Dim sngThinTimes As Single = CSng(Val(TextBox16.Text))
 
@@ -310,7 +310,7 @@ Partial Public Class Form1
                 End If
                 ' j \ iDataNoInOneWave makes the envelope step once per wavelength, so the
                 ' amplitude is constant within each cycle instead of decaying continuously.
-                OrgWaveData(j) = CSng((2.0 ^ CDbl(-((j \ iDataNoInOneWave) * iDataNoInOneWave / intDumpStart))) * Math.Sin(2 * Math.PI * j / iDataNoInOneWave))
+                OrgWaveData(j) = CSng((2.0 ^ CDbl(-((j \ iDataNoInOneWave) * iDataNoInOneWave / sngDumpStart))) * Math.Sin(2 * Math.PI * j / iDataNoInOneWave))
                 OrgWaveData(j) *= ((1 - sngThinRate) ^ dblRepeatSpm1) * ((1 - sngThinTimes) ^ dblRepeatSpm2)
             Next
 
@@ -518,8 +518,8 @@ Partial Public Class Form1
             Dim iPoints As Integer = CInt(iDataNoInOneWave * Val(TextBox25.Text))
 
             ' A window of fewer than 2 samples leaves the wave unchanged, so smoothing is skipped
-            ' by jumping to aaa.
-            If iPoints < 2 Then GoTo aaa
+            ' by jumping to EndSmoothing.
+            If iPoints < 2 Then GoTo EndSmoothing
 
             Dim sngOne As Single
             sngOne = 0
@@ -539,7 +539,7 @@ Partial Public Class Form1
             Next
         End If
 
-aaa:
+EndSmoothing:
         '生成した波形を報告する。
         Dim sngDistX, sngDistY, sngYCentor As Single
         If CheckBox6.Checked Then
@@ -606,14 +606,14 @@ aaa:
             For i = 0 To (iDistributionHight - 1)
                 ' Binomial weights over iDistributionHight points, with the complemented rate as
                 ' the last argument.
-                OrgDistForm(i) = CSng(Functions1.BinominalDistribution(iDistributionHight - 1, i, sngDistRate1))
+                OrgDistForm(i) = CSng(Functions1.BinomialDistribution(iDistributionHight - 1, i, sngDistRate1))
             Next
 
             If CheckBox8.Checked Then
                 For i = 0 To iDistHight - 1
                     ' A second distribution is added from iDistStartPosi on and weighted by
                     ' sngDistRate3. The buffer width set above covers its end.
-                    OrgDistForm(i + iDistStartPosi) += Functions1.BinominalDistribution(iDistHight - 1, i, sngDistRate2) * sngDistRate3
+                    OrgDistForm(i + iDistStartPosi) += Functions1.BinomialDistribution(iDistHight - 1, i, sngDistRate2) * sngDistRate3
                 Next
             End If
 
@@ -767,24 +767,24 @@ aaa:
                             Next
                         Else
                             'LAMBDA
-                            Dim sng1 As Single
+                            Dim sngCompression As Single
                             ' Compression ratio that fits each stage into the width of the first
                             ' stage. Heights are divided by it to keep the drawn area comparable.
                             ' For example, width 20 and lag 1 give 37/38 for stage 1 and 37/57 ≈
                             ' 0.65 for stage 2.
-                            sng1 = CSng((iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 2) / (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 1))
+                            sngCompression = CSng((iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 2) / (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 1))
 
                             dispposi = (g11 * (pixelYspace + pixelYDispHeight)) + pixelYspace + pixelYDispHeight
                             For i = 0 To iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 2
-                                sngXPosi = CSng(i * sng1 * sngPixelPerData) + pixelXspace
-                                sngXPosiNext = CSng(sngXPosi + sng1 * sngPixelPerData)
+                                sngXPosi = CSng(i * sngCompression * sngPixelPerData) + pixelXspace
+                                sngXPosiNext = CSng(sngXPosi + sngCompression * sngPixelPerData)
                                 If i + 1 < iDistributionTotalLength Then
                                     If CheckBox9.Checked Then
-                                        sngYPosiStart = CSng(dispposi - (2 * DataOneDistTemp(i) * sngYYYMid * sngFullScale * dblExtDistScale / sng1))
-                                        sngYPosiEnd = CSng(dispposi - (2 * DataOneDistTemp(i + 1) * sngYYYMid * sngFullScale * dblExtDistScale / sng1))
+                                        sngYPosiStart = CSng(dispposi - (2 * DataOneDistTemp(i) * sngYYYMid * sngFullScale * dblExtDistScale / sngCompression))
+                                        sngYPosiEnd = CSng(dispposi - (2 * DataOneDistTemp(i + 1) * sngYYYMid * sngFullScale * dblExtDistScale / sngCompression))
                                     Else
-                                        sngYPosiStart = dispposi - (2 * DataOneDistTemp(i) * sngYYYMid * sngFullScale / sng1)
-                                        sngYPosiEnd = dispposi - (2 * DataOneDistTemp(i + 1) * sngYYYMid * sngFullScale / sng1)
+                                        sngYPosiStart = dispposi - (2 * DataOneDistTemp(i) * sngYYYMid * sngFullScale / sngCompression)
+                                        sngYPosiEnd = dispposi - (2 * DataOneDistTemp(i + 1) * sngYYYMid * sngFullScale / sngCompression)
                                     End If
                                     g.DrawLine(pn3a, sngXPosi, sngYPosiStart, sngXPosiNext, sngYPosiEnd)
                                 End If
@@ -819,17 +819,17 @@ aaa:
                         Next
                     Else
                         'lambda
-                        Dim sng1 As Single
-                        sng1 = CSng((iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 2) / (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 1))
+                        Dim sngCompression As Single
+                        sngCompression = CSng((iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 2) / (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 1))
                         For i = 0 To iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 2
-                            sngXPosi = CSng(i * sng1 * sngPixelPerData) + pixelXspace : sngXPosiNext = CSng(sngXPosi + 1 * sngPixelPerData * sng1)
+                            sngXPosi = CSng(i * sngCompression * sngPixelPerData) + pixelXspace : sngXPosiNext = CSng(sngXPosi + 1 * sngPixelPerData * sngCompression)
                             If i + 1 < iDistributionTotalLength Then
                                 If CheckBox9.Checked Then
-                                    sngYPosiStart = dispposi - (2 * DataOneDist(i) * sngYYYMid * sngFullScale * dblExtDistScale / sng1)
-                                    sngYPosiEnd = dispposi - (2 * DataOneDist(i + 1) * sngYYYMid * sngFullScale * dblExtDistScale / sng1)
+                                    sngYPosiStart = dispposi - (2 * DataOneDist(i) * sngYYYMid * sngFullScale * dblExtDistScale / sngCompression)
+                                    sngYPosiEnd = dispposi - (2 * DataOneDist(i + 1) * sngYYYMid * sngFullScale * dblExtDistScale / sngCompression)
                                 Else
-                                    sngYPosiStart = dispposi - (2 * DataOneDist(i) * sngYYYMid * sngFullScale / sng1)
-                                    sngYPosiEnd = dispposi - (2 * DataOneDist(i + 1) * sngYYYMid * sngFullScale / sng1)
+                                    sngYPosiStart = dispposi - (2 * DataOneDist(i) * sngYYYMid * sngFullScale / sngCompression)
+                                    sngYPosiEnd = dispposi - (2 * DataOneDist(i + 1) * sngYYYMid * sngFullScale / sngCompression)
                                 End If
                                 g.DrawLine(pn3a, sngXPosi, sngYPosiStart, sngXPosiNext, sngYPosiEnd)
                             End If
@@ -916,17 +916,17 @@ aaa:
                         g.DrawLine(pn0, sngXPosi, sngYPosiStart, sngXPosiNext, sngYPosiEnd)
                     Next
 
-                    Dim sng1 As Single
-                    sng1 = CSng((iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 2) / (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 1))
+                    Dim sngCompression As Single
+                    sngCompression = CSng((iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 2) / (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 1))
                     For i = 0 To (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (g11 + 1)) - 2)
-                        sngXPosi = CSng((i * sng1 * sngPixelPerData) + pixelXspace) : sngXPosiNext = CSng(sngXPosi + 1 * sngPixelPerData * sng1)
+                        sngXPosi = CSng((i * sngCompression * sngPixelPerData) + pixelXspace) : sngXPosiNext = CSng(sngXPosi + 1 * sngPixelPerData * sngCompression)
                         If i + 1 < iDistributionTotalLength Then
                             If CheckBox9.Checked Then
-                                sngYPosiStart = CSng(sngYCentor - (2 / sng1 * DistForm(g11, i) * sngYYYMid * sngFullScale * dblExtDistScale))
-                                sngYPosiEnd = CSng(sngYCentor - (2 / sng1 * DistForm(g11, i + 1) * sngYYYMid * sngFullScale * dblExtDistScale))
+                                sngYPosiStart = CSng(sngYCentor - (2 / sngCompression * DistForm(g11, i) * sngYYYMid * sngFullScale * dblExtDistScale))
+                                sngYPosiEnd = CSng(sngYCentor - (2 / sngCompression * DistForm(g11, i + 1) * sngYYYMid * sngFullScale * dblExtDistScale))
                             Else
-                                sngYPosiStart = CSng(sngYCentor - (2 / sng1 * DistForm(g11, i) * sngYYYMid * sngFullScale))
-                                sngYPosiEnd = CSng(sngYCentor - (2 / sng1 * DistForm(g11, i + 1) * sngYYYMid * sngFullScale))
+                                sngYPosiStart = CSng(sngYCentor - (2 / sngCompression * DistForm(g11, i) * sngYYYMid * sngFullScale))
+                                sngYPosiEnd = CSng(sngYCentor - (2 / sngCompression * DistForm(g11, i + 1) * sngYYYMid * sngFullScale))
                             End If
                             g.DrawLine(pn3, sngXPosi, sngYPosiStart, sngXPosiNext, sngYPosiEnd)
                         End If

@@ -152,11 +152,11 @@ Partial Public Class Form1
         RadioButton11.Enabled = False
 
         '波形発生のアクティベート設定
-        WaveRadiobuttonCheckBboxEnableControl()
-        DistRadiobuttonCheckBboxEnableControl()     '分散状態
+        WaveRadiobuttonCheckBoxEnableControl()
+        DistRadiobuttonCheckBoxEnableControl()     '分散状態
 
         Timer1.Enabled = False   'メインのタイマー使用
-        CheckBbox9EnableControl()
+        CheckBox9EnableControl()
         ' CheckBox19 is usable only while CheckBox1 is checked, and CheckBox18 follows CheckBox3
         ' in the same way.
         If CheckBox1.Checked = True Then
@@ -315,7 +315,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TextBox3_TextChanged_1(sender As Object, e As EventArgs) Handles TextBox3.TextChanged
+    Private Sub TextBox3_TextChanged(sender As Object, e As EventArgs) Handles TextBox3.TextChanged
         If (bStartUp = True) Then Exit Sub   '初期化中
 
         If (Val(TextBox3.Text) < 1) Then
@@ -395,7 +395,7 @@ Partial Public Class Form1
 
         End If
     End Sub
-    Private Sub TextBox4_TextChanged_1(sender As Object, e As EventArgs) Handles TextBox4.TextChanged
+    Private Sub TextBox4_TextChanged(sender As Object, e As EventArgs) Handles TextBox4.TextChanged
         If (bStartUp = True) Then Exit Sub   '初期化中
 
         CheckTextBox4_12()
@@ -433,7 +433,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub TextBox5_TextChanged_1(sender As Object, e As EventArgs) Handles TextBox5.TextChanged
+    Private Sub TextBox5_TextChanged(sender As Object, e As EventArgs) Handles TextBox5.TextChanged
 
         If (bStartUp = True) Then Exit Sub   '初期化中
 
@@ -459,7 +459,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TextBox6_TextChanged_1(sender As Object, e As EventArgs) Handles TextBox6.TextChanged
+    Private Sub TextBox6_TextChanged(sender As Object, e As EventArgs) Handles TextBox6.TextChanged
         If (bStartUp = True) Then Exit Sub   '初期化中
 
         If (Val(TextBox6.Text) < 0) Then

@@ -23,7 +23,7 @@ Module Functions1
     End Function
     Public Function StandardDistribution(ByVal x As Double) As Double
         Dim rtn As Double
-        rtn = NominalDistribution(0, 1, x)
+        rtn = NormalDistribution(0, 1, x)
         Return rtn
     End Function
     Public Function HypergeometricDistribution(ByVal N As Integer, ByVal K As Integer, ByVal m As Integer, ByVal j As Integer) As Double
@@ -47,14 +47,14 @@ Module Functions1
             Return 1 / (Math.Sqrt(2 * Math.PI) * s * x) * Math.Exp(-1 * (Math.Log(x) - u) ^ 2 / (2 * s * s))
         End If
     End Function
-    Public Function NominalDistribution(ByVal U As Double, ByVal s As Double, ByVal x As Double) As Double
+    Public Function NormalDistribution(ByVal U As Double, ByVal s As Double, ByVal x As Double) As Double
         If s <= 0 Then
             Return -1
         Else
             Return 1 / Math.Sqrt(2 * Math.PI) / s * Math.Exp(-1 * (x - U) ^ 2 / 2 / s / s)
         End If
     End Function
-    Public Function BinominalDistribution(ByVal N As Double, ByVal x As Double, ByVal p As Double) As Double
+    Public Function BinomialDistribution(ByVal N As Double, ByVal x As Double, ByVal p As Double) As Double
         If N < 1 Or N < x Or x < 0 Or p > 1 Or p < 0 Then
             Return -1
         Else
@@ -65,9 +65,9 @@ Module Functions1
         If R < 0 Or x < 0 Then
             Return -1
         Else
-            ' The loop bound in Factproal converts x to Integer by rounding, so a fractional x is
-            ' not floored as it is in Factorial.
-            Return R ^ x * Math.Exp(-R) / Factproal(x)
+            ' The loop bound in FactorialProduct converts x to Integer by rounding, so a fractional
+            ' x is not floored as it is in Factorial.
+            Return R ^ x * Math.Exp(-R) / FactorialProduct(x)
         End If
     End Function
     Public Function Factoriala(ByVal N As Double) As Double
@@ -80,7 +80,7 @@ Module Functions1
         End If
         Return rtn
     End Function
-    Public Function Factproal(ByVal N As Double) As Double
+    Public Function FactorialProduct(ByVal N As Double) As Double
         Dim rtn As Double = 1
         Dim j As Integer
         For j = 1 To N
@@ -173,7 +173,7 @@ Module Functions1
     ''' <returns>N(m,t2)(t2:分散)</returns>
     Public Function GaussDistribution(ByVal x As Double, ByVal m As Double, ByVal t2 As Double) As Double
         Dim rtn As Double
-        ' t2 is the variance, not the standard deviation as in NominalDistribution.
+        ' t2 is the variance, not the standard deviation as in NormalDistribution.
         rtn = 1 / Math.Sqrt(2 * Math.PI * t2) * Math.Exp(-(x - m) ^ 2 / 2 / t2)
         Return rtn
     End Function

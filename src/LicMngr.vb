@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports System.ComponentModel
 
 Public Class LicMngr
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub LicMngr_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Me.Text = "License Manager" + ":" + Form1.Text
         If (Me.WindowState = FormWindowState.Normal) Then
@@ -21,7 +21,7 @@ Public Class LicMngr
     ''' <summary>
     ''' Clamping applies only in Normal state, so maximizing or minimizing is not limited.
     ''' </summary>
-    Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+    Private Sub LicMngr_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         If Me.WindowState = FormWindowState.Normal Then
             If (Me.Width < 333) Then Me.Width = 333
             If (Me.Width > 433) Then Me.Width = 433

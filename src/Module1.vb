@@ -911,39 +911,39 @@ error001:
     End Function
     '統計関数
     Public Function StandardDistribution(ByVal x As Integer) As Double
-        Return NominalDistribution(0, 1, x)
+        Return NormalDistribution(0, 1, x)
     End Function
     Public Function StandardDistribution(ByVal x As Double) As Double
-        Return NominalDistribution(0, 1, x)
+        Return NormalDistribution(0, 1, x)
     End Function
-    Public Function NominalDistribution(ByVal U As Single, ByVal s As Single, ByVal x As Single) As Single
+    Public Function NormalDistribution(ByVal U As Single, ByVal s As Single, ByVal x As Single) As Single
         If s <= 0 Then
             Return -1
         End If
         Return 1 / Math.Sqrt(2 * Math.PI) / s * Math.Exp(-1 * (x - U) ^ 2 / 2 / s / s)
     End Function
-    Public Function NominalDistribution(ByVal U As Double, ByVal s As Double, ByVal x As Double) As Double
+    Public Function NormalDistribution(ByVal U As Double, ByVal s As Double, ByVal x As Double) As Double
         If s <= 0 Then
             Return -1
         End If
         Return 1 / Math.Sqrt(2 * Math.PI) / s * Math.Exp(-1 * (x - U) ^ 2 / 2 / s / s)
     End Function
-    Public Function BinominalDistribution(ByVal N As Integer, ByVal x As Integer, ByVal p As Single) As Single
-        'Binominal distribution
+    Public Function BinomialDistribution(ByVal N As Integer, ByVal x As Integer, ByVal p As Single) As Single
+        'Binomial distribution
         If (N < 1) Or (N < x) Or (x < 0) Or (p > 1) Or (p < 0) Then
             Return -1
         End If
         Return Combination(N, x) * p ^ x * (1 - p) ^ (N - x)
     End Function
-    Public Function BinominalDistribution(ByVal N As Double, ByVal x As Double, ByVal p As Double) As Double
-        'Binominal distribution
+    Public Function BinomialDistribution(ByVal N As Double, ByVal x As Double, ByVal p As Double) As Double
+        'Binomial distribution
         If (N < 1) Or (N < x) Or (x < 0) Or (p > 1) Or (p < 0) Then
             Return -1
         End If
         Return Combination(N, x) * p ^ x * (1 - p) ^ (N - x)
     End Function
-    Public Function BinominalDistribution(ByVal N As Single, ByVal x As Single, ByVal p As Single) As Single
-        'Binominal distribution
+    Public Function BinomialDistribution(ByVal N As Single, ByVal x As Single, ByVal p As Single) As Single
+        'Binomial distribution
         If (N < 1) Or (N < x) Or (x < 0) Or (p > 1) Or (p < 0) Then
             Return -1
         End If
