@@ -111,9 +111,9 @@ Partial Public Class Form1
         ' and a second copy gets a name from month, day, hour, minute and second without zero
         ' padding, so 5 minutes appears as "5". Two saves within the same second produce the same
         ' name, so the second replaces the first.
-        DataSave("STATUS", System.Environment.CurrentDirectory.ToString + "\Last.ini")
+        DataSave("STATUS", System.Environment.CurrentDirectory + "\Last.ini")
         sTime = Now.Month.ToString + "_" + Now.Day.ToString + "_" + Now.Hour.ToString + "_" + Now.Minute.ToString + "_" + Now.Second.ToString
-        DataSave("STATUS", System.Environment.CurrentDirectory.ToString + "\temporary_" + sTime + ".ini")
+        DataSave("STATUS", System.Environment.CurrentDirectory + "\temporary_" + sTime + ".ini")
     End Sub
     ''' <summary>
     ''' 音源波形保存
@@ -289,14 +289,13 @@ Partial Public Class Form1
         ' and once with the word processor at a fixed install path; the two launches do not depend
         ' on each other: a program that is missing is reported after both were tried. The path is
         ' quoted, so a folder name with spaces stays one argument.
-        Dim veritas As Integer
         Dim sCommand As String
         On Error Resume Next
-        veritas = Shell("Explorer.exe """ + My.Application.Info.DirectoryPath _
+        Shell("Explorer.exe """ + My.Application.Info.DirectoryPath _
              + "\音速分散減衰の取説_help.mht""", AppWinStyle.NormalFocus)
         sCommand = "C:\Program Files\Microsoft Office\root\Office16\WINWORD.EXE """ +
                                    My.Application.Info.DirectoryPath + "\音速分散減衰の取説_help.mht"""
-        veritas = Shell(sCommand, AppWinStyle.NormalFocus)
+        Shell(sCommand, AppWinStyle.NormalFocus)
         If Err.Number <> 0 Then MsgBox(Err.Description, , "取説")
     End Sub
 

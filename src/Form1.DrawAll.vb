@@ -102,10 +102,8 @@ Partial Public Class Form1
 
         Dim intDistTimeLag As Integer = CInt(Val(TextBox7.Text))
 
-        Dim iDistTotalStart, iDistTotalEnd As Integer
         If CheckBox8.Checked Then
             iDistributionWidth = Max(iDistributionHight, iDistStartPosi + iDistHight)
-            iDistributionTotalLength = Max(iDistTotalStart, iDistTotalEnd)
         Else
             iDistributionWidth = iDistributionHight
         End If
@@ -119,7 +117,7 @@ Partial Public Class Form1
         ReDim OrgDistForm(iDistributionTotalLength)
 
         Dim sngFullScale As Single = CSng(Val(TextBox10.Text))
-        Dim dblExtDistScale As Double = CDbl(Val(TextBox14.Text))
+        Dim dblExtDistScale As Double = Val(TextBox14.Text)
 
         ' Each panel gets an equal share of the picture height after one gap above each panel and
         ' one below the last.
@@ -137,7 +135,7 @@ Partial Public Class Form1
         ' Pixels per sample, derived from the width of one wavelength, so every wave fills the
         ' plot width at sngLambdaNo wavelengths.
         Dim sngPixelPerData As Single = pixelOneLambda / iDataNoInOneWave
-        Dim sngXPosi, sngYPosiStart, sngYPosiEnd, sngXPosiNext, sngYPosiNext As Single
+        Dim sngXPosi, sngYPosiStart, sngYPosiEnd, sngXPosiNext As Single
 
         g.Clear(Color.White)
 
@@ -296,7 +294,7 @@ Partial Public Class Form1
             Dim sngThinRate As Single = CSng(Val(TextBox15.Text))
             Dim sngThinTimes As Single = CSng(Val(TextBox16.Text))
 
-            Dim dblRepeatSpm1, dblRepeatSpm2, dblRate As Double
+            Dim dblRepeatSpm1, dblRepeatSpm2 As Double
             dblRepeatSpm1 = 0 : dblRepeatSpm2 = 0
             For j = 0 To (iWaveConstNo - 1)
                 ' dblRepeatSpm1 counts the starts of whole wavelengths and dblRepeatSpm2 the
@@ -485,7 +483,7 @@ Partial Public Class Form1
         iTempPath = CInt(2 * Val(TextBox20.Text) * iDataNoInOneWave)
         sngTempRefl = CSng(Val(TextBox21.Text))
 
-        If (iTempPath <> 0) And (iTempPath <> 0) Then
+        If iTempPath <> 0 Then
             iTempAtt = iWaveTotalData \ iTempPath
             ' At most 50 echoes are added, however short the path is compared with the total
             ' length.
@@ -506,8 +504,6 @@ Partial Public Class Form1
                     For j = iWaveTotalData - 1 To 0 Step -1
                         If j > iTempPath * i Then
                             OrgWaveData(j) += OrgWaveDataDirect(j - iTempPath * i) * (sngTempRefl ^ i)
-                        Else
-                            OrgWaveData(j) = OrgWaveData(j)
                         End If
                     Next
                 Next
@@ -541,7 +537,7 @@ Partial Public Class Form1
 
 EndSmoothing:
         '生成した波形を報告する。
-        Dim sngDistX, sngDistY, sngYCentor As Single
+        Dim sngYCentor As Single
         If CheckBox6.Checked Then
             ' The source and boundary waves always go into the first panel, because no panel
             ' offset is added here.
@@ -721,9 +717,8 @@ EndSmoothing:
         '------------------------------------------------------------
         Dim iDistStart As Integer
         Dim g11, g1 As Integer '描画ﾀｲﾐﾝｸﾞｵﾌｾｯﾄ
-        Dim j1, j2, l, mm As Integer
+        Dim l, mm As Integer
         Dim dispposi As Single '全体の描画位置
-        Dim sngAver As Single
 
         Dim DataOneDist(iDistributionTotalLength) As Single
         Dim DataOneDistTemp(iDistributionTotalLength) As Single
@@ -838,7 +833,6 @@ EndSmoothing:
                 End If
             Next
 
-            sngAver = 0
             For l = 0 To iDistributionTotalLength - 1
                 ' Row g11 holds the distribution after (g11+1) × lag convolution steps. The wave
                 ' convolution below reads it from here.
@@ -862,8 +856,6 @@ EndSmoothing:
                     Dim nn As Integer = CInt((8 * (iDistributionWidth + ((iDistributionWidth - 1) * (g11 + 1) * intDistTimeLag) - 1)) / iDataNoInOneWave)
                     For i = 0 To nn
                         sngXPosi = pixelXspace + (i * pixelOneLambda / 8) : sngXPosiNext = sngXPosi
-                        If i = 0 Then
-                        End If
                         If i Mod 8 = 0 Then
                             sngYPosiStart = sngYCentor + SclSizeL : sngYPosiEnd = sngYCentor - 0
                         ElseIf i Mod 4 = 0 Then
@@ -903,8 +895,6 @@ EndSmoothing:
                     Dim nn As Integer = CInt((8 * (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag) - 1)) / iDataNoInOneWave) - 1
                     For i = 0 To nn
                         sngXPosi = pixelXspace + (i * pixelOneLambda / 8) : sngXPosiNext = sngXPosi
-                        If i = 0 Then
-                        End If
                         If i Mod 8 = 0 Then
                             sngYPosiStart = sngYCentor + SclSizeL : sngYPosiEnd = sngYCentor - 0
                         ElseIf i Mod 4 = 0 Then
@@ -952,8 +942,6 @@ EndSmoothing:
                 For i = 0 To nn
                     sngXPosi = CSng(((1 + gg) * intDistTimeLag * iDataNoInOneWave) * sngPixelPerData) + pixelXspace + (i * pixelOneLambda / 8)
                     sngXPosiNext = sngXPosi
-                    If i = 0 Then
-                    End If
                     If i Mod 8 = 0 Then
                         sngYPosiStart = sngYCentor + SclSizeL : sngYPosiEnd = sngYCentor - 0
                     ElseIf i Mod 4 = 0 Then
@@ -968,8 +956,6 @@ EndSmoothing:
                 For i = 0 To (iDistributionWidth + ((iDistributionWidth - 1) * intDistTimeLag * (gg + 1)) - 2)
                     sngXPosi = (i * sngPixelPerData) + CSng(((1 + gg) * intDistTimeLag * iDataNoInOneWave) * sngPixelPerData) + pixelXspace : sngXPosiNext = sngXPosi + 1 * sngPixelPerData
                     If CheckBox9.Checked Then
-                        Dim dblAttDistEx As Double
-                        dblAttDistEx = CDbl(Val(TextBox14.Text))
                         sngYPosiStart = sngYCentor - (2 * DistForm(gg, i) * sngYYYMid * sngFullScale * dblExtDistScale)
                         sngYPosiEnd = sngYCentor - (2 * DistForm(gg, i + 1) * sngYYYMid * sngFullScale * dblExtDistScale)
                     Else

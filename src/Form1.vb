@@ -125,7 +125,7 @@ Partial Public Class Form1
         Dim sLastIni As String
         ' Dir returns an empty string when the file does not exist. The path follows the current
         ' working directory, not the program's folder.
-        sLastIni = Dir(Environment.CurrentDirectory.ToString + "\Last.ini", FileAttribute.Normal)
+        sLastIni = Dir(Environment.CurrentDirectory + "\Last.ini", FileAttribute.Normal)
         If sLastIni <> "" Then
             Beep()
             Dim fAns As Integer
@@ -134,7 +134,7 @@ Partial Public Class Form1
                 ' DataOpen runs while bStartUp is still True, so the TextChanged handlers fired by
                 ' restored values neither clamp them nor redraw. Values read from Last.ini reach
                 ' the controls unchecked.
-                DataOpen("STATUS", Environment.CurrentDirectory.ToString + "\Last.ini")
+                DataOpen("STATUS", Environment.CurrentDirectory + "\Last.ini")
             End If
         End If
 
@@ -191,14 +191,14 @@ Partial Public Class Form1
         Dim u_dir As String
 
         ' Last.ini is the file offered for restoring at the next start.
-        DataSave("STATUS", Environment.CurrentDirectory.ToString + "\Last.ini")
+        DataSave("STATUS", Environment.CurrentDirectory + "\Last.ini")
 
         '終了の時刻 u_dir
         u_dir = Now.Month.ToString + "_" + Now.Day.ToString + "_" + Now.Hour.ToString + "_" + Now.Minute.ToString + "_" + Now.Second.ToString
 
         ' The timestamp has no year and no zero padding, for example 3_7_9_5_2. A save at the same
         ' month, day and time in a later year reuses the same name.
-        DataSave("STATUS", Environment.CurrentDirectory.ToString + "\Last_" + u_dir + ".ini")
+        DataSave("STATUS", Environment.CurrentDirectory + "\Last_" + u_dir + ".ini")
 
     End Sub
 
@@ -249,8 +249,6 @@ Partial Public Class Form1
             PictureBox1.Left = 2
             ' This leaves 20 pixels for the borders, so a 480-pixel form gives a width of 460.
             PictureBox1.Width = Me.Width - 16.0F - 4.0F
-
-            Dim bWorry As Boolean = False
 
             ' TextBox59 is moved out of the visible area rather than hidden.
             TextBox59.Left = -1000

@@ -22,9 +22,7 @@ Module Functions1
         VelocityDistribution = VD
     End Function
     Public Function StandardDistribution(ByVal x As Double) As Double
-        Dim rtn As Double
-        rtn = NormalDistribution(0, 1, x)
-        Return rtn
+        Return NormalDistribution(0, 1, x)
     End Function
     Public Function HypergeometricDistribution(ByVal N As Integer, ByVal K As Integer, ByVal m As Integer, ByVal j As Integer) As Double
         ' -1 is an error value, not a probability, so callers must test for it; the other
@@ -135,7 +133,6 @@ Module Functions1
     ''' Int32.MaxValue.
     ''' </summary>
     Public Function Factorial(ByVal aNumber As Integer) As Integer
-        aNumber = (Math.Floor(aNumber))
         If aNumber < 0 Or aNumber > 12 Then
             Return -1
         ElseIf aNumber = 0 Then
@@ -225,7 +222,6 @@ Module Functions1
                         ByVal max As Double, ByVal min As Double, ByVal GraphLabel As String)
         Dim i As Integer
         Dim GId As Graph = New Graph(pic, 0, CSng(N - 1), min, max, 20, 20)
-        Dim TimeW As Double
         ' Ticks fall every M/4 samples after rounding to Integer; e.g. M = 100 gives a tick every
         ' 25 samples, and M must be 3 or more so the spacing is not zero.
         M = M / 4
@@ -236,7 +232,6 @@ Module Functions1
         ' x(S) through x(S + N - 1) must exist.
         GId.PutAPoint(0, x(0 + S), cl, 1)
         For i = 0 To N - 1
-            TimeW = i
             GId.LineTo(i, x(i + S), cl, 1)
         Next
         If (cl = Color.Orange) Then
@@ -260,7 +255,6 @@ Module Functions1
                         ByVal NS As Integer, ByVal NN As Integer, ByVal cnn As Color)
         Dim i As Integer
         Dim GId As Graph = New Graph(pic, 0, CSng(N - 1), min, max, 20, 20)
-        Dim TimeW As Double
         M = M / 4
         GId.Axis(0, N - 1, min, max, Color.DarkGray, 1, "T")
         ' Unlike the other overload, no tick is drawn at sample 0.
@@ -275,7 +269,6 @@ Module Functions1
         Next
         GId.PutAPoint(0, x(0 + S), cl, 1)
         For i = 0 To N - 1
-            TimeW = i
             GId.LineTo(i, x(i + S), cl, 1)
         Next
         If (cl = Color.Orange) Then

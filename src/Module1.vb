@@ -190,7 +190,6 @@ Module Module1
     'フィルター関数　、n=次数
     Public Sub CalcFIRfilter(ByVal RCfactor As Integer, ByVal iWaveLength As Integer, ByVal iWaveResolution As Integer, ByRef Data() As Double, ByVal h() As Double)
         Dim y As Double
-        Dim n As Long
         Dim i As Long, j As Long, k As Long
         Dim SumN As Double
         For i = 0 To RCfactor - 1
@@ -1015,7 +1014,6 @@ error001:
 
     '階乗の関数
     Public Function Factorial(ByVal aNumber As Integer) As Integer
-        aNumber = Math.Floor(aNumber)
         If (aNumber < 0) Or (aNumber > 12) Then
             Return -1
         End If
