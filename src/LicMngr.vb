@@ -58,12 +58,12 @@ Public Class LicMngr
             MsgBox("Not right mail address!", MsgBoxStyle.OkOnly, "Caution")
         Else
             TextBox1.Text = Trim(TextBox4.Text)
-            TextBox1.Text += Chr(13) + Chr(10) + Trim(TextBox5.Text)
-            TextBox1.Text += Chr(13) + Chr(10) + Trim(TextBox7.Text)
-            TextBox1.Text += Chr(13) + Chr(10) + Trim(TextBox8.Text)
-            TextBox1.Text += Chr(13) + Chr(10) + Trim(TextBox6.Text)
-            TextBox1.Text += Chr(13) + Chr(10) + Trim(TextBox2.Text)
-            TextBox1.Text += Chr(13) + Chr(10) + getPCinfos()
+            TextBox1.Text += vbCrLf + Trim(TextBox5.Text)
+            TextBox1.Text += vbCrLf + Trim(TextBox7.Text)
+            TextBox1.Text += vbCrLf + Trim(TextBox8.Text)
+            TextBox1.Text += vbCrLf + Trim(TextBox6.Text)
+            TextBox1.Text += vbCrLf + Trim(TextBox2.Text)
+            TextBox1.Text += vbCrLf + getPCinfos()
 
             ' Save and send become available only after every field passes.
             Button2.Enabled = True
@@ -92,9 +92,9 @@ Public Class LicMngr
                       sFileName + vbCr +
                       "Please Email this file to us", vbOKCancel, "Confirm!")
 
-        ' OK returns 1; any other answer deletes the file just written, so it is kept only on
+        ' Any answer other than OK deletes the file just written, so it is kept only on
         ' confirmation.
-        If ires <> 1 Then
+        If ires <> vbOK Then
             System.IO.File.Delete(sFileName)
         End If
         Button4.Enabled = True
@@ -119,7 +119,7 @@ Public Class LicMngr
 
         ires = MsgBox("Email to ExampleLab Co.,Ltd." & vbCr & _
         "for Generate License", vbOKCancel, "Confirm!")
-        If ires <> 1 Then Exit Sub
+        If ires <> vbOK Then Exit Sub
 
         ' 送信先メールアドレス
         strMailAddress = "license@examplelab.example"

@@ -330,10 +330,10 @@ Module Module1
     Public Function KeyUpDownChangeTextData(ByVal s As String, ByVal e As Integer, min As Double, max As Double, incS As Double, incL As Double) As String
         Dim s2 As Double
         s2 = Val(s)
-        If e = 38 Then s2 += incS
-        If e = 40 Then s2 -= incS
-        If e = 33 Then s2 += incL
-        If e = 34 Then s2 -= incL
+        If e = Keys.Up Then s2 += incS
+        If e = Keys.Down Then s2 -= incS
+        If e = Keys.PageUp Then s2 += incL
+        If e = Keys.PageDown Then s2 -= incL
 
         If s2 < min Then s2 = min
         If s2 > max Then s2 = max
@@ -343,12 +343,12 @@ Module Module1
     Public Function KeyUpDownChangeTextData(ByVal s As String, ByVal e As Integer, min As Double, max As Double, incS As Double, incL As Double, incM As Double) As String
         Dim s2 As Double
         s2 = Val(s)
-        If e = 38 Then s2 += incS
-        If e = 40 Then s2 -= incS
-        If e = 33 Then s2 += incL
-        If e = 34 Then s2 -= incL
-        If e = 37 Then s2 -= incM
-        If e = 39 Then s2 += incM
+        If e = Keys.Up Then s2 += incS
+        If e = Keys.Down Then s2 -= incS
+        If e = Keys.PageUp Then s2 += incL
+        If e = Keys.PageDown Then s2 -= incL
+        If e = Keys.Left Then s2 -= incM
+        If e = Keys.Right Then s2 += incM
 
         If s2 < min Then s2 = min
         If s2 > max Then s2 = max
