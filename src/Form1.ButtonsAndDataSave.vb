@@ -330,7 +330,7 @@ Partial Public Class Form1
                     If type = "DISTRIBUTE SOURCE" Then .Title = "Save Distribution As..."
                     If type = "DISTRIBUTE FUNCS" Then .Title = "Save Distribute Functions As..."
                     If type = "DISTRIBUTED WAVE" Then .Title = "Save Distributed Waves As..."
-                    .Filter = "CSC(*sv)|*.csv"
+                    .Filter = "CSV(*.csv)|*.csv"
                     .DefaultExt = "csv"
                     .FilterIndex = 1     'Filter combobox first
                     .AddExtension = True 'auto add extension
