@@ -1,5 +1,3 @@
-Imports System.Net.NetworkInformation
-
 Public Class LicMngrTests
     Private Shared Function Filled() As LicMngr
         ' main sets the access code of the licence type.
