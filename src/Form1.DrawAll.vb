@@ -517,21 +517,21 @@ Partial Public Class Form1
             ' by jumping to EndSmoothing.
             If iPoints < 2 Then GoTo EndSmoothing
 
-            Dim sngOne As Single
-            sngOne = 0
+            Dim sngSum As Single
+            sngSum = 0
 
             ' Trailing moving average, run backward so every sum reads unsmoothed earlier samples.
             ' Near the start, fewer samples exist but the sum is still divided by iPoints, so the
             ' first samples are pulled toward zero.
             For j = iWaveTotalData - 1 To 0 Step -1
-                sngOne = 0
+                sngSum = 0
                 For i = 0 To iPoints - 1
                     If j - i < 0 Then
                     Else
-                        sngOne += OrgWaveData(j - i)
+                        sngSum += OrgWaveData(j - i)
                     End If
                 Next
-                OrgWaveData(j) = sngOne / iPoints
+                OrgWaveData(j) = sngSum / iPoints
             Next
         End If
 
